@@ -1,0 +1,56 @@
+Partial Class ProductInManage
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents SelectRevokeButton As System.Windows.Forms.Button
+    Friend WithEvents IsValidCheckBox As System.Windows.Forms.CheckBox
+    Friend WithEvents RevokeButton As System.Windows.Forms.Button
+    Friend WithEvents ExcelButton As System.Windows.Forms.Button
+    Friend WithEvents ClassComboBox As System.Windows.Forms.ComboBox
+    Friend WithEvents ProductCountLabel As System.Windows.Forms.Label
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents ListInComboBox As System.Windows.Forms.ComboBox
+    Friend WithEvents ByDateTimePicker2 As System.Windows.Forms.DateTimePicker
+    Friend WithEvents ShowButton As System.Windows.Forms.Button
+    Friend WithEvents ByDateTimePicker1 As System.Windows.Forms.DateTimePicker
+    Friend WithEvents ByProductIDTextBox As System.Windows.Forms.TextBox
+    Friend WithEvents ByProductNameTextBox As System.Windows.Forms.TextBox
+    Friend WithEvents PrintButton As System.Windows.Forms.Button
+    Friend WithEvents ProductInDataGridView As System.Windows.Forms.DataGridView
+    Friend WithEvents ByCreatorCheckBox As System.Windows.Forms.CheckBox
+    Friend WithEvents ByProductIDCheckBox As System.Windows.Forms.CheckBox
+    Friend WithEvents ByListCheckBox As System.Windows.Forms.CheckBox
+    Friend WithEvents ByDateCheckBox As System.Windows.Forms.CheckBox
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents BySupplierCheckBox As System.Windows.Forms.CheckBox
+    Friend WithEvents ByProductNameCheckBox As System.Windows.Forms.CheckBox
+    Friend WithEvents ByProductClassCheckBox As System.Windows.Forms.CheckBox
+    Friend WithEvents CreatorComboBox As System.Windows.Forms.ComboBox
+    Friend WithEvents SupplierComboBox As System.Windows.Forms.ComboBox
+    Friend WithEvents EditButton As System.Windows.Forms.Button
+    Friend WithEvents EditListAccessDescribeButton As System.Windows.Forms.Button
+    Friend WithEvents ByBarcodeCheckBox As System.Windows.Forms.CheckBox
+    Friend WithEvents ByBarcodeTextBox As System.Windows.Forms.TextBox
+    Friend WithEvents BySupplierCountButton As System.Windows.Forms.Button
+    Friend WithEvents ByCreatorCountButton As System.Windows.Forms.Button
+    Friend WithEvents ByProductClassCountButton As System.Windows.Forms.Button
+    Friend WithEvents ByProductCountButton As System.Windows.Forms.Button
+    Friend WithEvents ReFreshProductMaxStoreNumButton As System.Windows.Forms.Button
+    Friend WithEvents Label4 As System.Windows.Forms.Label
+    Friend WithEvents ReferDaysTextBox As System.Windows.Forms.TextBox
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents ByMonthCountButton As System.Windows.Forms.Button
+    Friend WithEvents ByYearCountButton As System.Windows.Forms.Button
+    Friend WithEvents ByDayCountButton As System.Windows.Forms.Button
+    Friend WithEvents ByListCountButton As System.Windows.Forms.Button
+    Friend WithEvents RefreshSupplierButton As System.Windows.Forms.Button
+    Friend WithEvents RefreshCreatorButton As System.Windows.Forms.Button
+    Friend WithEvents DeleteRowButton As System.Windows.Forms.Button
+    Friend WithEvents ByCreatorClassCountButton As System.Windows.Forms.Button
+    Friend WithEvents BySupplierClassCountButton As System.Windows.Forms.Button
+    Friend WithEvents EditAllListAccessDescribeButton As System.Windows.Forms.Button
+    Friend WithEvents MakeUpCheckBox As System.Windows.Forms.CheckBox
+    Friend WithEvents StoreTypeComboBox As System.Windows.Forms.ComboBox
+    Friend WithEvents Label5 As System.Windows.Forms.Label
+    Friend WithEvents ByStoreTypeCountButton As System.Windows.Forms.Button
+    Friend WithEvents UserManageShowButton As System.Windows.Forms.Button
+End Class

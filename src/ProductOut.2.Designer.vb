@@ -1,0 +1,60 @@
+Partial Class ProductOut
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents DeleteProductInButton As System.Windows.Forms.Button
+    Friend WithEvents ProductOutDataGridView As System.Windows.Forms.DataGridView
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents ProductGroupBox As System.Windows.Forms.GroupBox
+    Friend WithEvents ShowAllButton As System.Windows.Forms.Button
+    Friend WithEvents ShowButton As System.Windows.Forms.Button
+    Friend WithEvents ProductDataGridView As System.Windows.Forms.DataGridView
+    Friend WithEvents ClassTreeView As System.Windows.Forms.TreeView
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents OutSubmitButton As System.Windows.Forms.Button
+    Friend WithEvents PrintButton As System.Windows.Forms.Button
+    Friend WithEvents SellerComboBox As System.Windows.Forms.ComboBox
+    Friend WithEvents Label4 As System.Windows.Forms.Label
+    Friend WithEvents ProductCountLabel As System.Windows.Forms.Label
+    Friend WithEvents ExcelButton As System.Windows.Forms.Button
+    Friend WithEvents PriceGroupBox As System.Windows.Forms.GroupBox
+    Friend WithEvents ByPriceOutRadioButton As System.Windows.Forms.RadioButton
+    Friend WithEvents CreatorComboBox As System.Windows.Forms.ComboBox
+    Friend WithEvents Label6 As System.Windows.Forms.Label
+    Friend WithEvents ByIDCheckBox As System.Windows.Forms.CheckBox
+    Friend WithEvents ByStoreNumCheckBox As System.Windows.Forms.CheckBox
+    Friend WithEvents ByPriceInCheckBox As System.Windows.Forms.CheckBox
+    Friend WithEvents ByBarcodeCheckBox As System.Windows.Forms.CheckBox
+    Friend WithEvents ByNameCheckBox As System.Windows.Forms.CheckBox
+    Friend WithEvents ByClassCheckBox As System.Windows.Forms.CheckBox
+    Friend WithEvents Label22 As System.Windows.Forms.Label
+    Friend WithEvents ByStoreNumTextBox2 As System.Windows.Forms.TextBox
+    Friend WithEvents Label7 As System.Windows.Forms.Label
+    Friend WithEvents ByStoreNumTextBox1 As System.Windows.Forms.TextBox
+    Friend WithEvents ByBarcodeTextBox As System.Windows.Forms.TextBox
+    Friend WithEvents Label5 As System.Windows.Forms.Label
+    Friend WithEvents ByPriceInTextBox2 As System.Windows.Forms.TextBox
+    Friend WithEvents Label10 As System.Windows.Forms.Label
+    Friend WithEvents ByPriceInTextBox1 As System.Windows.Forms.TextBox
+    Friend WithEvents ByIDTextBox As System.Windows.Forms.TextBox
+    Friend WithEvents Label11 As System.Windows.Forms.Label
+    Friend WithEvents Label12 As System.Windows.Forms.Label
+    Friend WithEvents Label13 As System.Windows.Forms.Label
+    Friend WithEvents ByNameTextBox As System.Windows.Forms.TextBox
+    Friend WithEvents MoneyCountButton As System.Windows.Forms.Button
+    Friend WithEvents LoadMyDescribeCheckBox As System.Windows.Forms.CheckBox
+    Friend WithEvents ByPriceInRadioButton As System.Windows.Forms.RadioButton
+    Friend WithEvents CreatorPriceCheckBox As System.Windows.Forms.CheckBox
+    Friend WithEvents Label8 As System.Windows.Forms.Label
+    Friend WithEvents SellerPriceCheckBox As System.Windows.Forms.CheckBox
+    Friend WithEvents CreatorDescribeCheckBox As System.Windows.Forms.CheckBox
+    Friend WithEvents SellerDescribeCheckBox As System.Windows.Forms.CheckBox
+    Friend WithEvents ClearProductButton As System.Windows.Forms.Button
+    Friend WithEvents ListDraftComboBox As System.Windows.Forms.ComboBox
+    Friend WithEvents ListOutComboBox As System.Windows.Forms.ComboBox
+    Friend WithEvents SaveAsDraftButton As System.Windows.Forms.Button
+    Friend WithEvents RefreshListDraftButton As System.Windows.Forms.Button
+    Friend WithEvents RefreshListOutButton As System.Windows.Forms.Button
+    Friend WithEvents LoadListDraftDataButton As System.Windows.Forms.Button
+
+End Class

@@ -1,0 +1,55 @@
+Partial Class ProductOutManage
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents ProductOutDataGridView As System.Windows.Forms.DataGridView
+    Friend WithEvents PrintButton As System.Windows.Forms.Button
+    Friend WithEvents ByProductNameTextBox As System.Windows.Forms.TextBox
+    Friend WithEvents ByProductIDTextBox As System.Windows.Forms.TextBox
+    Friend WithEvents ByDateTimePicker1 As System.Windows.Forms.DateTimePicker
+    Friend WithEvents ShowButton As System.Windows.Forms.Button
+    Friend WithEvents ByDateTimePicker2 As System.Windows.Forms.DateTimePicker
+    Friend WithEvents ListOutComboBox As System.Windows.Forms.ComboBox
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents ProductCountLabel As System.Windows.Forms.Label
+    Friend WithEvents ClassComboBox As System.Windows.Forms.ComboBox
+    Friend WithEvents ExcelButton As System.Windows.Forms.Button
+    Friend WithEvents RevokeButton As System.Windows.Forms.Button
+    Friend WithEvents IsValidCheckBox As System.Windows.Forms.CheckBox
+    Friend WithEvents SelectRevokeButton As System.Windows.Forms.Button
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents ByDateCheckBox As System.Windows.Forms.CheckBox
+    Friend WithEvents ByListCheckBox As System.Windows.Forms.CheckBox
+    Friend WithEvents ByProductClassCheckBox As System.Windows.Forms.CheckBox
+    Friend WithEvents ByProductIDCheckBox As System.Windows.Forms.CheckBox
+    Friend WithEvents ByProductNameCheckBox As System.Windows.Forms.CheckBox
+    Friend WithEvents BySellerCheckBox As System.Windows.Forms.CheckBox
+    Friend WithEvents ByCreatorCheckBox As System.Windows.Forms.CheckBox
+    Friend WithEvents SellerComboBox As System.Windows.Forms.ComboBox
+    Friend WithEvents CreatorComboBox As System.Windows.Forms.ComboBox
+    Friend WithEvents CountProfitButton As System.Windows.Forms.Button
+    Friend WithEvents EditButton As System.Windows.Forms.Button
+    Friend WithEvents EditListAccessDescribeButton As System.Windows.Forms.Button
+    Friend WithEvents ByBarcodeTextBox As System.Windows.Forms.TextBox
+    Friend WithEvents ByBarcodeCheckBox As System.Windows.Forms.CheckBox
+    Friend WithEvents ByProductCountButton As System.Windows.Forms.Button
+    Friend WithEvents ByProductClassCountButton As System.Windows.Forms.Button
+    Friend WithEvents ByCreatorCountButton As System.Windows.Forms.Button
+    Friend WithEvents BySellerCountButton As System.Windows.Forms.Button
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents ReferDaysTextBox As System.Windows.Forms.TextBox
+    Friend WithEvents Label4 As System.Windows.Forms.Label
+    Friend WithEvents ReFreshProductMinStoreNumButton As System.Windows.Forms.Button
+    Friend WithEvents ByListCountButton As System.Windows.Forms.Button
+    Friend WithEvents ByDayCountButton As System.Windows.Forms.Button
+    Friend WithEvents DelAbnormalInPriceRecordButton As System.Windows.Forms.Button
+    Friend WithEvents ByYearCountButton As System.Windows.Forms.Button
+    Friend WithEvents ByMonthCountButton As System.Windows.Forms.Button
+    Friend WithEvents RefreshInPriceButton As System.Windows.Forms.Button
+    Friend WithEvents RefreshCreatorButton As System.Windows.Forms.Button
+    Friend WithEvents RefreshSellerButton As System.Windows.Forms.Button
+    Friend WithEvents DeleteRowButton As System.Windows.Forms.Button
+    Friend WithEvents ByCreatorClassCountButton As System.Windows.Forms.Button
+    Friend WithEvents BySellerClassCountButton As System.Windows.Forms.Button
+    Friend WithEvents EditAllListAccessDescribeButton As System.Windows.Forms.Button
+    Friend WithEvents MakeUpCheckBox As System.Windows.Forms.CheckBox
+End Class
