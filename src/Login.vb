@@ -261,7 +261,7 @@ Public Class Login
     End Sub
 
     Private Sub Label3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Label3.Click
-        SoftInfo.ShowDialog()
+        My.Forms.SoftInfo.ShowDialog()
     End Sub
 
     Private Sub ManageRadioButton_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ManageRadioButton.CheckedChanged

@@ -335,7 +335,7 @@ Public Class MainManage
     End Sub
 
     Private Sub SoftInfoButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SoftInfoButton.Click
-        SoftInfo.ShowDialog()
+        My.Forms.SoftInfo.ShowDialog()
     End Sub
 
     Private Sub RegisterInfoButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RegisterInfoButton.Click
@@ -413,7 +413,7 @@ Public Class MainManage
     End Sub
 
     Private Sub SoftInfoToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SoftInfoToolStripMenuItem.Click
-        SoftInfo.ShowDialog()
+        My.Forms.SoftInfo.ShowDialog()
     End Sub
 
     Private Sub RegisterInfoToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RegisterInfoToolStripMenuItem.Click

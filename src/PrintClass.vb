@@ -45,7 +45,7 @@ Friend Class PrintClass
 
 End Class
 
-Namespace Microsoft.Samples.WinForms.VB.PrintingExample5
+Namespace Global.Microsoft.Samples.WinForms.VB.PrintingExample5
 
     Public Class TextFilePrintDocument
         Inherits PrintDocument

@@ -259,7 +259,7 @@ Partial Public Class ProductInManage
             ProductAccessState = 2
             ' The display name is name, brand, model and specification, separated by single
             ' spaces; all parts except the name are trimmed.
-            ProductAccessName = ProductInDataGridView.CurrentRow.Cells("商品名称").Value.ToString() & " " & Trim(ProductInDataGridView.CurrentRow.Cells("商品品牌").Value.ToString()) & " " & Trim(ProductInDataGridView.CurrentRow.Cells("商品型号").Value.ToString()) & " " & Trim(ProductInDataGridView.CurrentRow.Cells("商品规格").Value.ToString())
+            ProductAccessName = ProductInDataGridView.CurrentRow.Cells("商品名称").Value.ToString() & " " & Strings.Trim(ProductInDataGridView.CurrentRow.Cells("商品品牌").Value.ToString()) & " " & Strings.Trim(ProductInDataGridView.CurrentRow.Cells("商品型号").Value.ToString()) & " " & Strings.Trim(ProductInDataGridView.CurrentRow.Cells("商品规格").Value.ToString())
             ProductAccessPrice = ProductInDataGridView.CurrentRow.Cells("入库价").Value.ToString()
             ProductAccessNum = ProductInDataGridView.CurrentRow.Cells("入库数量").Value.ToString()
             ProductAccessUnit = ProductInDataGridView.CurrentRow.Cells("单位").Value.ToString()
