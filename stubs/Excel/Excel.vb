@@ -10,7 +10,6 @@ Namespace Global.Microsoft.Office.Interop.Excel
     Public Class Application
         Public ReadOnly Property Workbooks As New Workbooks(Me)
         Public Property Selection As Range
-        Private IsVisible As Boolean
 
         Public ReadOnly Property ActiveWindow As Window
             Get
@@ -27,12 +26,8 @@ Namespace Global.Microsoft.Office.Interop.Excel
             End Set
         End Property
 
-        Public Property Visible As Boolean
-            Get
-                Return IsVisible
-            End Get
+        Public WriteOnly Property Visible As Boolean
             Set(ByVal value As Boolean)
-                IsVisible = value
                 If value Then
                     For Each Book As Workbook In Workbooks.Books
                         Book.SaveCsv()
