@@ -37,9 +37,9 @@ Namespace Global.System.Data.OleDb
             If Not Text.RegularExpressions.Regex.IsMatch(CStr(Provider), "^microsoft\.(ace|jet)\.oledb", Text.RegularExpressions.RegexOptions.IgnoreCase) Then
                 Throw New InvalidOperationException("The '" & CStr(Provider) & "' provider is not registered on the local machine.")
             End If
-            Path = CStr(Path).Trim().Replace("\", "/")
-            If Not IO.File.Exists(Path) Then Throw New OleDbException("Could not find file '" & CStr(Path) & "'.")
-            Sqlite = New SqliteConnection("Data Source=" & CStr(Path) & ";Journal Mode=WAL")
+            Dim File As String = CStr(Path).Trim().Replace("\", "/")
+            If Not IO.File.Exists(File) Then Throw New OleDbException("Could not find file '" & CStr(Path).Trim() & "'.")
+            Sqlite = New SqliteConnection("Data Source=" & File & ";Journal Mode=WAL")
             OleDbException.Wrap(Sub() Sqlite.Open())
         End Sub
 
