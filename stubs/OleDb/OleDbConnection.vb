@@ -26,8 +26,7 @@ Namespace Global.System.Data.OleDb
         End Property
 
         ' Opens the file named by "data source=" (a Windows path: "\" is turned to "/"), as ACE
-        ' does only for an Access provider and only when the file is there. In WAL mode a reader
-        ' left open does not hold off another connection's writes, as in Access.
+        ' does only for an Access provider and only when the file is there.
         Public Sub Open()
             If State = ConnectionState.Open Then Throw New InvalidOperationException("The connection was not closed. The connection's current state is open.")
             Dim Settings As New Common.DbConnectionStringBuilder With {.ConnectionString = ConnectionString}
@@ -39,7 +38,7 @@ Namespace Global.System.Data.OleDb
             End If
             Dim File As String = CStr(Path).Trim().Replace("\", "/")
             If Not IO.File.Exists(File) Then Throw New OleDbException("Could not find file '" & CStr(Path).Trim() & "'.")
-            Sqlite = New SqliteConnection("Data Source=" & File & ";Journal Mode=WAL")
+            Sqlite = New SqliteConnection("Data Source=" & File)
             OleDbException.Wrap(Sub() Sqlite.Open())
         End Sub
 
