@@ -36,9 +36,9 @@ Namespace Global.System.Data.OleDb
             If Not Text.RegularExpressions.Regex.IsMatch(CStr(Provider), "^microsoft\.(ace|jet)\.oledb", Text.RegularExpressions.RegexOptions.IgnoreCase) Then
                 Throw New InvalidOperationException("The '" & CStr(Provider) & "' provider is not registered on the local machine.")
             End If
-            Dim File As String = CStr(Path).Trim().Replace("\", "/")
-            If Not IO.File.Exists(File) Then Throw New OleDbException("Could not find file '" & CStr(Path).Trim() & "'.")
-            Sqlite = New SqliteConnection("Data Source=" & File)
+            Dim FilePath As String = CStr(Path).Trim().Replace("\", "/")
+            If Not IO.File.Exists(FilePath) Then Throw New OleDbException("Could not find file '" & CStr(Path).Trim() & "'.")
+            Sqlite = New SqliteConnection("Data Source=" & FilePath)
             OleDbException.Wrap(Sub() Sqlite.Open())
         End Sub
 
