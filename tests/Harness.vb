@@ -1,6 +1,8 @@
 ' Helpers shared by every test.
 '   UI.Run(Sub() ... End Sub)   runs a test's body on the one UI thread (STA, with a message loop) where the
-'                               program's forms live; My.Forms.X there are the program's own default instances.
+'                               program's forms live.
+'   UI.Forms.X                  the program's default instance of form X there (what My.Forms.X, or plain X,
+'                               is in the program's code): open a form as the program does, UI.Forms.X.Show().
 '   UI.StartProgram()           closes every open form, deletes config.xml and ZalmeLia.accdb in the program
 '                               folder and shows My.Forms.Login as My.Application shows its main form: Login
 '                               writes a new config.xml and copies the built ZalmeLiaBasic.accdb, and makes its
@@ -18,13 +20,19 @@ Imports System.Threading
 
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 
-Public Module UI
+Friend Module UI
     Public ReadOnly Seen As New List(Of String)
     Public ReadOnly Replies As New Queue(Of DialogResult)
     Private ReadOnly Dialogs As New Queue(Of Action(Of Form))
     Private ReadOnly Handled As New HashSet(Of Form)
     Private Context As SynchronizationContext
     Private Watch As Windows.Forms.Timer
+
+    Public ReadOnly Property Forms As Global.ZalmeLia.My.MyProject.MyForms
+        Get
+            Return Global.ZalmeLia.My.MyProject.Forms
+        End Get
+    End Property
 
     Public Sub OnDialog(action As Action(Of Form))
         Dialogs.Enqueue(action)
@@ -56,8 +64,8 @@ Public Module UI
         File.Delete(Path.Combine(Application.StartupPath, "config.xml"))
         File.Delete(Path.Combine(Application.StartupPath, "ZalmeLia.accdb"))
         Modcon.DatabaseConnect = False
-        My.Forms.Login.Show()
-        Return My.Forms.Login
+        Forms.Login.Show()
+        Return Forms.Login
     End Function
 
     Private Sub StartThread()
