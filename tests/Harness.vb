@@ -85,6 +85,10 @@ Friend Module UI
         t.SetApartmentState(ApartmentState.STA)
         t.Start()
         ready.Wait()
+        AddHandler AppDomain.CurrentDomain.ProcessExit, Sub()
+                                                           Context.Post(Sub() Application.ExitThread(), Nothing)
+                                                           t.Join(5000)
+                                                       End Sub
     End Sub
 
     ' Runs in every message loop of the UI thread, the modal ones included; the action runs as a message of
