@@ -135,6 +135,8 @@ Partial Public Class ProductManage
             ds = m.GetDateSet(sProductSQl, "Product")
             ProductDataGridView.DataSource = ds.Tables("Product").DefaultView
         End If
+        ' Mono's grid makes no column of its own for a byte-array field, so the pictures get theirs here.
+        If ByProductPictureCheckBox.Checked And Not ProductDataGridView.Columns.Contains("商品图片") Then ProductDataGridView.Columns.Add(New DataGridViewImageColumn With {.Name = "商品图片", .HeaderText = "商品图片", .DataPropertyName = "商品图片"})
         If ByProductPictureCheckBox.Checked Then
             ProductDataGridView.AutoSizeColumnsMode = DataGridViewAutoSizeColumnsMode.None
             ProductDataGridView.AutoSizeRowsMode = DataGridViewAutoSizeRowsMode.None
