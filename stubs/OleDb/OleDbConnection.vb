@@ -26,8 +26,7 @@ Namespace Global.System.Data.OleDb
         End Property
 
         ' Opens the file named by "data source=" (a Windows path: "\" is turned to "/"), as ACE
-        ' does only for an Access provider and only when the file is there. In WAL mode a reader
-        ' left open does not hold off another connection's writes, as in Access.
+        ' does only for an Access provider and only when the file is there.
         Public Sub Open()
             If State = ConnectionState.Open Then Throw New InvalidOperationException("The connection was not closed. The connection's current state is open.")
             Dim Settings As New Common.DbConnectionStringBuilder With {.ConnectionString = ConnectionString}
@@ -37,9 +36,9 @@ Namespace Global.System.Data.OleDb
             If Not Text.RegularExpressions.Regex.IsMatch(CStr(Provider), "^microsoft\.(ace|jet)\.oledb", Text.RegularExpressions.RegexOptions.IgnoreCase) Then
                 Throw New InvalidOperationException("The '" & CStr(Provider) & "' provider is not registered on the local machine.")
             End If
-            Path = CStr(Path).Trim().Replace("\", "/")
-            If Not IO.File.Exists(Path) Then Throw New OleDbException("Could not find file '" & CStr(Path) & "'.")
-            Sqlite = New SqliteConnection("Data Source=" & CStr(Path) & ";Journal Mode=WAL")
+            Dim File As String = CStr(Path).Trim().Replace("\", "/")
+            If Not IO.File.Exists(File) Then Throw New OleDbException("Could not find file '" & CStr(Path).Trim() & "'.")
+            Sqlite = New SqliteConnection("Data Source=" & File)
             OleDbException.Wrap(Sub() Sqlite.Open())
         End Sub
 
