@@ -135,8 +135,12 @@ Partial Public Class ProductManage
             ds = m.GetDateSet(sProductSQl, "Product")
             ProductDataGridView.DataSource = ds.Tables("Product").DefaultView
         End If
-        ' Mono's grid makes no column of its own for a byte-array field, so the pictures get theirs here.
-        If ByProductPictureCheckBox.Checked And Not ProductDataGridView.Columns.Contains("商品图片") Then ProductDataGridView.Columns.Add(New DataGridViewImageColumn With {.Name = "商品图片", .HeaderText = "商品图片", .DataPropertyName = "商品图片"})
+        ' Mono's grid makes no column of its own for a byte-array field, and its picture cells can't show an empty
+        ' one, so the pictures get their column here.
+        If ByProductPictureCheckBox.Checked And Not ProductDataGridView.Columns.Contains("商品图片") Then
+            ProductDataGridView.Columns.Add(New DataGridViewImageColumn With {.Name = "商品图片", .HeaderText = "商品图片", .DataPropertyName = "商品图片"})
+            AddHandler ProductDataGridView.CellFormatting, Sub(s, a) If ProductDataGridView.Columns(a.ColumnIndex).Name = "商品图片" AndAlso Not TypeOf a.Value Is Byte() Then a.Value = Nothing : a.FormattingApplied = True
+        End If
         If ByProductPictureCheckBox.Checked Then
             ProductDataGridView.AutoSizeColumnsMode = DataGridViewAutoSizeColumnsMode.None
             ProductDataGridView.AutoSizeRowsMode = DataGridViewAutoSizeRowsMode.None

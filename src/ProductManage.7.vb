@@ -292,8 +292,9 @@ Partial Public Class ProductManage
     '在显示中删除当前行
     Private Sub DisplayButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DisplayButton.Click
         If ProductDataGridView.RowCount <= 0 Then Exit Sub
-        ' Removes the row from the grid only; the database is not touched.
-        ProductDataGridView.Rows.RemoveAt(ProductDataGridView.CurrentRow.Index)
+        ' Removes the row from the grid only; the database is not touched. The row is deleted from the bound
+        ' view, as RemoveAt does on Windows: under Mono RemoveAt on a bound grid drops the last row shown instead.
+        ProductDataGridView.CurrentRow.DataBoundItem.Delete()
     End Sub
 
     '批量更新商品分类
