@@ -210,12 +210,14 @@ Public Class ProductManageTests
                    pm.ShowAllButton.PerformClick()
                    pm.NormalStoreNumTextBox.Text = "12"
                    pm.ReFreshNormalStroeNumButton.PerformClick()
+                   pm.StoreNumTextBox.Text = "7"
+                   pm.ReFreshStoreNumButton.PerformClick()
                    UI.Replies.Enqueue(DialogResult.OK) : UI.Replies.Enqueue(DialogResult.Yes)
                    pm.ReFreshClassButton.PerformClick()
                    pm.ReFreshSearchWordButton.PerformClick()
                    pm.ReFreshBarcodeButton.PerformClick()
-                   Assert.Equal(4, UI.Seen.Where(Function(s) s = "成功更新商品表里的  2 条记录！").Count())
-                   Assert.Equal("C0ID1|12|KKKL MRSPLB", Scalar("select Barcode || '|' || cast(NormalStoreNum as int) || '|' || SearchWord from ProductMain where ID=1"))
+                   Assert.Equal(5, UI.Seen.Where(Function(s) s = "成功更新商品表里的  2 条记录！").Count())
+                   Assert.Equal("C0ID1|12|7|KKKL MRSPLB", Scalar("select Barcode || '|' || cast(NormalStoreNum as int) || '|' || cast(StoreNum as int) || '|' || SearchWord from ProductMain where ID=1"))
                End Sub)
     End Sub
 
@@ -297,6 +299,23 @@ Public Class ProductManageTests
                    pm.PriceOutTextBox.Text = "abc"
                    pm.SubmitButton.PerformClick()
                    Assert.Equal("0", Scalar("select PriceOut from ProductMain where Barcode='690002'"))
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub OperatorOfLevelThreeCanOnlyBrowse()
+        UI.Run(Sub()
+                   Dim f = UI.StartProgram()
+                   Dim db As New ClassData
+                   db.OpenDB()
+                   db.ExecuteCommand("update UserMain set UserLevel=3")
+                   db.CloseDB()
+                   f.UserRadioButton.Checked = True
+                   f.TextBox1.Text = "无名用户" : f.TextBox2.Text = "123"
+                   f.LoginButton.PerformClick()
+                   UI.Forms.MainManage.ProductManageToolStripMenuItem1.PerformClick()
+                   Dim pm = UI.Forms.ProductManage
+                   Assert.Equal({False, False, False, False, False, False, True}, {pm.AddButton.Enabled, pm.ChangeButton.Enabled, pm.DeleteButton.Enabled, pm.ExcelButton.Enabled, pm.ReFreshBarcodeButton.Enabled, pm.ProductClassManageShowButton.Enabled, pm.ShowAllButton.Enabled})
                End Sub)
     End Sub
 End Class
