@@ -187,7 +187,10 @@ Public Class ProductClassManage
             Else
                 MsgBox("操作失败!")
             End If
-            ' The tree is reloaded whether the command succeeded or failed.
+            ' The tree is reloaded whether the command succeeded or failed. Under Mono, clearing a tree moves
+            ' the selection from node to node and raises AfterSelect, which would load another class into
+            ' the editor (Windows raises none while clearing), so the selection is dropped first.
+            ClassTreeView.SelectedNode = Nothing
             ClassTreeView.Nodes.Clear()
             LoadClassTreeView("select * from ProductClass where ParentID=0 Order By InOrder,ClassName,ClassID", Nothing)
             objData.CloseDB()

@@ -114,6 +114,7 @@ Public Class ProductManageTests
     Public Sub ClassAddedShowsInTheTreeUnderItsParent()
         UI.Run(Sub()
                    Dim pm = OpenProductManage()
+                   Dim child As String = Nothing
                    UI.OnDialog(Sub(f)
                                    Dim pc = DirectCast(f, ProductClassManage)
                                    pc.AddButton.PerformClick()
@@ -121,10 +122,11 @@ Public Class ProductManageTests
                                    pc.ClassComboBox.SelectedIndex = 0
                                    pc.ClassNameTextBox.Text = "饮料"
                                    pc.ClassSubmitButton.PerformClick()
-                                   Assert.Equal("饮料", pc.ClassTreeView.Nodes(0).Nodes(0).Text)
+                                   child = pc.ClassTreeView.Nodes(0).Nodes(0).Text
                                End Sub)
                    pm.ProductClassManageShowButton.PerformClick()
                    Assert.Equal({"确定提交该数据？！", "操作成功!"}, UI.Seen)
+                   Assert.Equal("饮料", child)
                    Assert.Equal("饮料", pm.ClassTreeView.Nodes(0).Nodes(0).Text)
                End Sub)
     End Sub
@@ -133,6 +135,7 @@ Public Class ProductManageTests
     Public Sub ClassRulesOnEditAndDelete()
         UI.Run(Sub()
                    Dim pm = OpenProductManage()
+                   Dim trees As New List(Of String)
                    UI.OnDialog(Sub(f)
                                    Dim pc = DirectCast(f, ProductClassManage)
                                    pc.AddButton.PerformClick()
@@ -143,11 +146,16 @@ Public Class ProductManageTests
                                    pc.ParentIDSetCheckBox.Checked = True
                                    pc.ClassComboBox.SelectedIndex = pc.ClassComboBox.Items.Cast(Of item)().ToList().FindIndex(Function(i) i.text.EndsWith("饮料"))
                                    pc.ClassSubmitButton.PerformClick()
+                                   pc.ParentIDSetCheckBox.Checked = False
+                                   pc.ClassNameTextBox.Text = "饮品"
+                                   pc.ClassSubmitButton.PerformClick()
+                                   trees.Add(String.Join(",", From n As TreeNode In pc.ClassTreeView.Nodes Select n.Text))
                                    pc.DeleteButton.PerformClick()
-                                   Assert.Equal({"默认商品类别"}, (From n As TreeNode In pc.ClassTreeView.Nodes Select n.Text).ToArray())
+                                   trees.Add(String.Join(",", From n As TreeNode In pc.ClassTreeView.Nodes Select n.Text))
                                End Sub)
                    pm.ProductClassManageShowButton.PerformClick()
-                   Assert.Equal({"确定提交该数据？！", "操作成功!", "确定提交该数据？！", "不能把自已做为父类或子类！", "确定删除该数据？注意，如果该分类包含子类也将会删除！", "删除成功!"}, UI.Seen)
+                   Assert.Equal({"确定提交该数据？！", "操作成功!", "确定提交该数据？！", "不能把自已做为父类或子类！", "确定提交该数据？！", "操作成功!", "确定删除该数据？注意，如果该分类包含子类也将会删除！", "删除成功!"}, UI.Seen)
+                   Assert.Equal({"饮品,默认商品类别", "默认商品类别"}, trees)
                End Sub)
     End Sub
 
