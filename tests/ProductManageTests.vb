@@ -33,10 +33,10 @@ Public Class ProductManageTests
         Return (From r As DataGridViewRow In pm.ProductDataGridView.Rows Select CStr(r.Cells("商品名称").Value)).ToArray()
     End Function
 
-    ' A user's click on a grid row.
-    Private Shared Sub ClickRow(grid As DataGridView, row As Integer)
+    ' A user's click (or double-click) on a grid row.
+    Private Shared Sub ClickRow(grid As DataGridView, row As Integer, Optional handler As String = "OnMouseClick")
         grid.CurrentCell = grid.Rows(row).Cells(0)
-        grid.GetType().GetMethod("OnMouseClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(grid, {New MouseEventArgs(MouseButtons.Left, 1, 1, 1, 0)})
+        grid.GetType().GetMethod(handler, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(grid, {New MouseEventArgs(MouseButtons.Left, 2, 1, 1, 0)})
     End Sub
 
     Private Shared Function Scalar(sql As String) As String
@@ -324,6 +324,24 @@ Public Class ProductManageTests
                    UI.Forms.MainManage.ProductManageToolStripMenuItem1.PerformClick()
                    Dim pm = UI.Forms.ProductManage
                    Assert.Equal({False, False, False, False, False, False, True}, {pm.AddButton.Enabled, pm.ChangeButton.Enabled, pm.DeleteButton.Enabled, pm.ExcelButton.Enabled, pm.ReFreshBarcodeButton.Enabled, pm.ProductClassManageShowButton.Enabled, pm.ShowAllButton.Enabled})
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub DoubleClickPicksTheProductForTheInListQuery()
+        UI.Run(Sub()
+                   Dim pm = OpenProductManage()
+                   AddProduct(pm, "可口可乐", "3.5")
+                   pm.Close()
+                   UI.Forms.MainManage.ProductInManageToolStripMenuItem.PerformClick()
+                   UI.OnDialog(Sub(f)
+                                   Dim picker = DirectCast(f, ProductManage)
+                                   picker.ShowAllButton.PerformClick()
+                                   ClickRow(picker.ProductDataGridView, 0, "OnMouseDoubleClick")
+                               End Sub)
+                   UI.Forms.ProductInManage.ProductManageShowButton.PerformClick()
+                   Assert.Equal("1", UI.Forms.ProductInManage.ByProductIDTextBox.Text)
+                   Assert.Equal("", Modcon.LastForm)
                End Sub)
     End Sub
 End Class
