@@ -7,7 +7,7 @@ Public Class SupplierClassManage
         Me.Icon = New System.Drawing.Icon(Application.StartupPath & "\ZalmeLia.ico")
         Me.ClassTreeView.Nodes.Clear()
         ShowClassList()
-        Me.Text = "供应商类别管理" & "-" & CompanyName & "-" & SoftInfo
+        Me.Text = "供应商类别管理" & "-" & Modcon.CompanyName & "-" & SoftInfo
         '下面是权限判断
         Me.AddButton.Enabled = RoleCheck(UserLevel, "ClassAdd") '如果有权限记录，则启用相应的按钮，无则禁用
         Me.EditButton.Enabled = RoleCheck(UserLevel, "ClassEdit") '如果有权限记录，则启用相应的按钮，无则禁用

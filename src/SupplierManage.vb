@@ -22,7 +22,7 @@ Public Class SupplierManage
         Else
             InfoLabel.Visible = False
         End If
-        Me.Text = "供就商管理-" & CompanyName & "-" & SoftInfo
+        Me.Text = "供就商管理-" & Modcon.CompanyName & "-" & SoftInfo
     End Sub
     'settree
     Public Sub ShowClassList()
@@ -295,7 +295,7 @@ Public Class SupplierManage
         Dim COLUMN_Index = 0
         Dim str As String
         mybook = myExcel.Workbooks.Add
-        mybook.Application.ActiveWindow.Caption = CompanyName & "供应商表" & Now.ToString("yyyyMMdd")
+        mybook.Application.ActiveWindow.Caption = Modcon.CompanyName & "供应商表" & Now.ToString("yyyyMMdd")
         mysheet = mybook.Worksheets("sheet1")
 
         '表头
@@ -323,7 +323,7 @@ Public Class SupplierManage
         End With
 
         '公司名称以及表名称
-        str = vbCrLf & CompanyName & "供应商表（日期：" & Now.ToString("yyyy-MM-dd") & "）" & vbCrLf
+        str = vbCrLf & Modcon.CompanyName & "供应商表（日期：" & Now.ToString("yyyy-MM-dd") & "）" & vbCrLf
         myExcel.Cells(ROW_Index, 1) = str
 
         'Put Column heading in Excel sheet.
@@ -374,7 +374,7 @@ Public Class SupplierManage
             .MergeCells = True
         End With
 
-        myExcel.Cells(ROW_Index, 1) = vbCrLf & "供应商总数：" & ROW_Index - 3 & " 位 " & Chr(13) & vbCrLf & CompanyName & "  电话：" & Telephone & " 地址：" & Address & vbCrLf
+        myExcel.Cells(ROW_Index, 1) = vbCrLf & "供应商总数：" & ROW_Index - 3 & " 位 " & Chr(13) & vbCrLf & Modcon.CompanyName & "  电话：" & Telephone & " 地址：" & Address & vbCrLf
 
         With mysheet.PageSetup
         End With

@@ -1,0 +1,242 @@
+Imports System.Reflection
+Imports System.Runtime.ExceptionServices
+
+' Sellers, suppliers, operators and their classes, through the forms as the main window and the `>>` buttons open them.
+' The six forms share their designs: the helpers reach their controls by name.
+Public Class PartiesTests
+    Private Shared Function Login(name As String, password As String, Optional manager As Boolean = True) As MainManage
+        Dim f = UI.StartProgram()
+        f.ManageRadioButton.Checked = manager
+        f.UserRadioButton.Checked = Not manager
+        f.TextBox1.Text = name : f.TextBox2.Text = password
+        f.LoginButton.PerformClick()
+        UI.Seen.Clear()
+        Return UI.Forms.MainManage
+    End Function
+
+    ' UI.OnDialog, with a failure inside the dialog kept to fail the test once the dialog has closed.
+    Private Shared Failure As ExceptionDispatchInfo
+    Private Shared Sub OnDialog(action As Action(Of Form))
+        UI.OnDialog(Sub(f)
+                        Try
+                            action(f)
+                        Catch ex As Exception
+                            If Failure Is Nothing Then Failure = ExceptionDispatchInfo.Capture(ex)
+                        End Try
+                    End Sub)
+    End Sub
+
+    Private Shared Sub Run(body As Action)
+        Failure = Nothing
+        UI.Run(body)
+        If Failure IsNot Nothing Then Failure.Throw()
+    End Sub
+
+    Private Shared Function C(f As Form, name As String) As Object
+        Return f.Controls.Find(name, True)(0)
+    End Function
+
+    Private Shared Function Grid(f As Form) As DataGridView
+        Return C(f, f.GetType().Name.Replace("Manage", "DataGridView"))
+    End Function
+
+    Private Shared Sub Press(f As Form, ParamArray names() As String)
+        For Each n In names
+            C(f, n).PerformClick()
+        Next
+    End Sub
+
+    ' A user's click (or double-click) on a grid row.
+    Private Shared Sub ClickRow(f As Form, row As Integer, Optional handler As String = "OnMouseClick")
+        Dim g = Grid(f)
+        g.CurrentCell = g.Rows(row).Cells(0)
+        g.GetType().GetMethod(handler, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(g, {New MouseEventArgs(MouseButtons.Left, 2, 1, 1, 0)})
+    End Sub
+
+    Private Shared Function RowOf(f As Form, value As String) As Integer
+        Return Grid(f).Rows.Cast(Of DataGridViewRow)().First(Function(r) r.Cells(1).Value.ToString() = value).Index
+    End Function
+
+    Private Shared Function Scalar(sql As String) As String
+        Dim db As New ClassData
+        db.OpenDB()
+        Dim t = db.GetDateSetNoName(sql).Tables(0)
+        db.CloseDB()
+        Return If(t.Rows.Count = 0, Nothing, t.Rows(0)(0).ToString())
+    End Function
+
+    ' Add, edit and delete one party on its form.
+    Private Shared Sub AddEditDelete(f As Form, table As String, name As String)
+        Press(f, "AddButton")
+        C(f, "ClassComboBox").SelectedIndex = 0
+        If TypeOf f Is UserManage Then C(f, "UserNameTextBox").Text = name
+        C(f, "NameTextBox").Text = name : C(f, "PasswordTextBox").Text = "abc123"
+        Press(f, "SubmitButton", "ShowButton")
+        ClickRow(f, RowOf(f, name))
+        Press(f, "ChangeButton")
+        C(f, "TelephoneTextBox").Text = "5551234"
+        Press(f, "SubmitButton")
+        Assert.Equal("5551234", Scalar("select Telephone from " & table & " where ID=" & C(f, "IDTextBox").Text))
+        Press(f, "ShowButton")
+        ClickRow(f, RowOf(f, name))
+        Press(f, "DeleteButton")
+        Assert.Equal({"确定提交该数据？！", "操作成功!", "确定提交该数据？！", "操作成功!", "确定删除该数据？注意，如果该分类包含子类也将会删除！", "删除成功!"}, UI.Seen)
+        Assert.Equal(1, CInt(Scalar("select count(*) from " & table)))
+    End Sub
+
+    <Fact>
+    Public Sub SupplierAddEditDelete()
+        Run(Sub()
+                   OnDialog(Sub(f) AddEditDelete(f, "SupplierMain", "东方批发"))
+                   Login("admin", "123").SupplierManageToolStripMenuItem.PerformClick()
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub SellerAddEditDelete()
+        Run(Sub()
+                   OnDialog(Sub(f) AddEditDelete(f, "SellerMain", "西城商行"))
+                   Login("admin", "123").SellerManageToolStripMenuItem.PerformClick()
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub UserAddEditDelete()
+        Run(Sub()
+                   OnDialog(Sub(f) AddEditDelete(f, "UserMain", "zhang3"))
+                   Login("admin", "123").UserManageToolStripMenuItem.PerformClick()
+               End Sub)
+    End Sub
+
+    ' Add, edit (moved under a parent), reset and delete on a class form.
+    Private Shared Sub ClassJobs(f As Form, table As String)
+        Dim tree As TreeView = C(f, "ClassTreeView")
+        Press(f, "AddButton")
+        C(f, "ClassNameTextBox").Text = "新类别" : C(f, "InOrderTextBox").Text = "5"
+        Press(f, "ClassSubmitButton")
+        tree.SelectedNode = tree.Nodes.Cast(Of TreeNode)().First(Function(n) n.Text = "新类别")
+        Press(f, "EditButton")
+        C(f, "ParentIDSetCheckBox").Checked = True
+        C(f, "ClassComboBox").SelectedIndex = 0
+        C(f, "ClassNameTextBox").Text = "改后类别"
+        Press(f, "ClassSubmitButton")
+        Assert.Equal("1", Scalar("select ParentID from " & table & " where ClassName='改后类别'"))
+        Press(f, "ResetButton")
+        Assert.Equal("", C(f, "ClassNameTextBox").Text)
+        tree.SelectedNode = tree.Nodes(0).Nodes(0)
+        Press(f, "DeleteButton")
+        Assert.Equal({"确定提交该数据？！", "操作成功!", "确定提交该数据？！", "操作成功!", "确定删除该数据？注意，如果该分类包含子类也将会删除！", "删除成功!"}, UI.Seen)
+        Assert.Equal(0, tree.Nodes(0).Nodes.Count)
+        Assert.Equal(1, CInt(Scalar("select count(*) from " & table)))
+    End Sub
+
+    <Fact>
+    Public Sub SupplierClassAddEditResetDelete()
+        Run(Sub()
+                   OnDialog(Sub(f) ClassJobs(f, "SupplierClass"))
+                   Login("admin", "123").SupplierClassManageToolStripMenuItem.PerformClick()
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub SellerClassAddEditResetDelete()
+        Run(Sub()
+                   OnDialog(Sub(f) ClassJobs(f, "SellerClass"))
+                   Login("admin", "123").SellerClassManageToolStripMenuItem.PerformClick()
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub UserClassAddEditResetDelete()
+        Run(Sub()
+                   OnDialog(Sub(f) ClassJobs(f, "UserClass"))
+                   Login("admin", "123").UserClassManageToolStripMenuItem.PerformClick()
+               End Sub)
+    End Sub
+
+    ' Class tree, show, show all and the name/pinyin search, then the pinyin refresh and the Excel export.
+    Private Shared Sub BrowseRefreshExport(f As Form, table As String, title As String)
+        Dim g = Grid(f), tree As TreeView = C(f, "ClassTreeView")
+        tree.SelectedNode = tree.Nodes(0)
+        Assert.Equal(1, g.Rows.Count)
+        Press(f, "ShowButton")
+        Assert.Equal(1, g.Rows.Count)
+        Press(f, "ShowAllButton")
+        Assert.Equal(1, g.Rows.Count)
+        C(f, "ByNameTextBox").Text = "wm"
+        Assert.Equal(0, g.Rows.Count)
+        Press(f, "ShowButton", "ReFreshSearchWordButton")
+        Assert.StartsWith("WM", Scalar("select SearchWord from " & table))
+        C(f, "ByNameTextBox").Text = "x"
+        C(f, "ByNameTextBox").Text = "wm"
+        Assert.Equal(1, g.Rows.Count)
+        Press(f, "ExcelButton")
+        Dim csv = File.ReadAllText(Path.Combine(Application.StartupPath, Modcon.CompanyName & title & "表" & Now.ToString("yyyyMMdd") & ".csv"))
+        Assert.Contains(g.Rows(0).Cells(1).Value.ToString(), csv)
+    End Sub
+
+    <Fact>
+    Public Sub SupplierBrowseSearchRefreshExport()
+        Run(Sub()
+                   OnDialog(Sub(f) BrowseRefreshExport(f, "SupplierMain", "供应商"))
+                   Login("admin", "123").SupplierManageToolStripMenuItem.PerformClick()
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub SellerBrowseSearchRefreshExport()
+        Run(Sub()
+                   OnDialog(Sub(f) BrowseRefreshExport(f, "SellerMain", "代理商"))
+                   Login("admin", "123").SellerManageToolStripMenuItem.PerformClick()
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub UserBrowseSearchRefreshExport()
+        Run(Sub()
+                   OnDialog(Sub(f) BrowseRefreshExport(f, "UserMain", "用户"))
+                   Login("admin", "123").UserManageToolStripMenuItem.PerformClick()
+               End Sub)
+    End Sub
+
+    ' A double-click on a row hands its ID back to the form whose `>>` opened the list.
+    Private Shared Sub Pick(f As Form)
+        Press(f, "ShowAllButton")
+        ClickRow(f, Grid(f).Rows.Count - 1, "OnMouseDoubleClick")
+    End Sub
+
+    Private Shared Function Added(table As String, nameColumn As String) As String
+        Dim db As New ClassData
+        db.OpenDB()
+        db.ExecuteCommand("insert into " & table & "(" & nameColumn & ",ContactName,ClassID) values('picked','picked',1)")
+        db.CloseDB()
+        Return Scalar("select max(ID) from " & table)
+    End Function
+
+    <Fact>
+    Public Sub PickSupplierAndOperatorForProductIn()
+        Run(Sub()
+                   Dim main = Login("admin", "123")
+                   Dim supplier = Added("SupplierMain", "MyName"), creator = Added("UserMain", "UserName")
+                   main.ProductInButton.PerformClick()
+                   OnDialog(AddressOf Pick)
+                   OnDialog(AddressOf Pick)
+                   UI.Forms.ProductIn.SupplierManageShowButton.PerformClick()
+                   UI.Forms.ProductIn.UserManageShowButton.PerformClick()
+                   Assert.Equal(supplier, DirectCast(UI.Forms.ProductIn.SupplierComboBox.SelectedItem, item).value)
+                   Assert.Equal(creator, DirectCast(UI.Forms.ProductIn.CreatorComboBox.SelectedItem, item).value)
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub PickSellerForProductOut()
+        Run(Sub()
+                   Dim main = Login("admin", "123")
+                   Dim seller = Added("SellerMain", "MyName")
+                   main.ProductOutButton.PerformClick()
+                   OnDialog(AddressOf Pick)
+                   UI.Forms.ProductOut.SellerManageShowButton.PerformClick()
+                   Assert.Equal(seller, DirectCast(UI.Forms.ProductOut.SellerComboBox.SelectedItem, item).value)
+               End Sub)
+    End Sub
+End Class
