@@ -4,8 +4,12 @@ Imports System.Runtime.ExceptionServices
 ' Sellers, suppliers, operators and their classes, through the forms as the main window and the `>>` buttons open them.
 ' The six forms share their designs: the helpers reach their controls by name.
 Public Class PartiesTests
-    Private Shared Function Login(name As String, password As String, Optional manager As Boolean = True) As MainManage
+    ' Starts the program anew and logs in; a user's restart keeps the database (same:=True).
+    Private Shared Function Login(name As String, password As String, Optional manager As Boolean = True, Optional same As Boolean = False) As MainManage
+        Dim db = Path.Combine(Application.StartupPath, "ZalmeLia.accdb")
+        Dim kept = If(same, File.ReadAllBytes(db), Nothing)
         Dim f = UI.StartProgram()
+        If same Then File.WriteAllBytes(db, kept)
         f.ManageRadioButton.Checked = manager
         f.UserRadioButton.Checked = Not manager
         f.TextBox1.Text = name : f.TextBox2.Text = password
@@ -238,5 +242,118 @@ Public Class PartiesTests
                    UI.Forms.ProductOut.SellerManageShowButton.PerformClick()
                    Assert.Equal(seller, DirectCast(UI.Forms.ProductOut.SellerComboBox.SelectedItem, item).value)
                End Sub)
+    End Sub
+    <Fact>
+    Public Sub PickForTheRecordForms()
+        Run(Sub()
+                Dim main = Login("admin", "123")
+                Dim supplier = Added("SupplierMain", "MyName"), creator = Added("UserMain", "UserName")
+                main.ProductInManageToolStripMenuItem.PerformClick()
+                main.ProductOutManageToolStripMenuItem.PerformClick()
+                OnDialog(AddressOf Pick)
+                OnDialog(AddressOf Pick)
+                UI.Forms.ProductInManage.SupplierManageShowButton.PerformClick()
+                UI.Forms.ProductOutManage.UserManageShowButton.PerformClick()
+                Assert.Equal(supplier, DirectCast(UI.Forms.ProductInManage.SupplierComboBox.SelectedItem, item).value)
+                Assert.Equal(creator, DirectCast(UI.Forms.ProductOutManage.CreatorComboBox.SelectedItem, item).value)
+            End Sub)
+    End Sub
+
+    ' An operator added in 用户管理 logs in with the 用户 choice; at the default level 3 the parties' lists are read-only.
+    <Fact>
+    Public Sub AddedOperatorLogsInWithLevelThreeRights()
+        Run(Sub()
+                OnDialog(Sub(f)
+                             Press(f, "AddButton")
+                             C(f, "ClassComboBox").SelectedIndex = 0
+                             C(f, "UserNameTextBox").Text = "li4" : C(f, "PasswordTextBox").Text = "pw123" : C(f, "NameTextBox").Text = "李四" : C(f, "LevelTextBox").Text = "3"
+                             Press(f, "SubmitButton")
+                         End Sub)
+                Login("admin", "123").UserManageToolStripMenuItem.PerformClick()
+                Dim main = Login("li4", "pw123", manager:=False, same:=True)
+                Assert.Equal({"li4", "李四", "3"}, {Modcon.UserName, UserRealName, CStr(UserLevel)})
+                Assert.False(main.TopMenuStrip.Items.Contains(main.TopUserToolStripMenuItem))
+                main.ProductInButton.PerformClick()
+                Assert.False(UI.Forms.ProductIn.UserManageShowButton.Visible)
+                OnDialog(Sub(f)
+                             Assert.False(C(f, "AddButton").Enabled Or C(f, "ChangeButton").Enabled Or C(f, "DeleteButton").Enabled Or C(f, "ExcelButton").Enabled)
+                             Press(f, "ShowButton")
+                             Assert.False(Grid(f).Columns("用户密码").Visible)
+                         End Sub)
+                UI.Forms.ProductIn.SupplierManageShowButton.PerformClick()
+            End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub EmptyNamesAreRefused()
+        Run(Sub()
+                Dim main = Login("admin", "123")
+                For Each item In {main.SupplierManageToolStripMenuItem, main.UserManageToolStripMenuItem, main.SupplierClassManageToolStripMenuItem}
+                    OnDialog(Sub(f)
+                                 Press(f, "AddButton")
+                                 C(f, "ClassComboBox").SelectedIndex = If(TypeOf f Is SupplierClassManage, -1, 0)
+                                 If TypeOf f Is UserManage Then C(f, "UserNameTextBox").Text = "wang5" : C(f, "PasswordTextBox").Text = "abc123"
+                                 Press(f, If(TypeOf f Is SupplierClassManage, "ClassSubmitButton", "SubmitButton"))
+                             End Sub)
+                    item.PerformClick()
+                Next
+                Assert.Equal({"确定提交该数据？！", "名字未填写！", "确定提交该数据？！", "名字未填写！", "确定提交该数据？！", "类别名称未填写！"}, UI.Seen)
+                Assert.Equal("1 1 1", Scalar("select (select count(*) from SupplierMain) || ' ' || (select count(*) from UserMain) || ' ' || (select count(*) from SupplierClass)"))
+            End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub UserNameThatExistsIsRefusedOnAddAndEdit()
+        Run(Sub()
+                OnDialog(Sub(f)
+                             For Each name In {"zhang3", "ZHANG3"}
+                                 Press(f, "AddButton")
+                                 C(f, "ClassComboBox").SelectedIndex = 0
+                                 C(f, "UserNameTextBox").Text = name : C(f, "PasswordTextBox").Text = "abc123" : C(f, "NameTextBox").Text = "张三"
+                                 Press(f, "SubmitButton")
+                             Next
+                             Press(f, "ShowButton")
+                             ClickRow(f, RowOf(f, "无名用户"))
+                             Press(f, "ChangeButton")
+                             C(f, "UserNameTextBox").Text = "zhang3"
+                             Press(f, "SubmitButton")
+                         End Sub)
+                Login("admin", "123").UserManageToolStripMenuItem.PerformClick()
+                Assert.Equal({"确定提交该数据？！", "操作成功!", "确定提交该数据？！", "用户名已存在！请重新输入！", "确定提交该数据？！", "用户名已存在！请重新输入！"}, UI.Seen)
+                Assert.Equal("1", Scalar("select count(*) from UserMain where UserName='zhang3'"))
+            End Sub)
+    End Sub
+
+    ' The code deletes a class whatever is in it: its suppliers then show under 显示所有 only. A class can't be moved
+    ' under itself or under one of its own children.
+    <Fact>
+    Public Sub ClassRulesOnDeleteInUseAndOnParent()
+        Run(Sub()
+                Dim main = Login("admin", "123")
+                OnDialog(Sub(f)
+                             Dim tree As TreeView = C(f, "ClassTreeView")
+                             tree.SelectedNode = tree.Nodes(0)
+                             For Each parent In {0, 1}
+                                 Press(f, "EditButton")
+                                 C(f, "ParentIDSetCheckBox").Checked = True
+                                 C(f, "ClassComboBox").SelectedIndex = parent
+                                 Press(f, "ClassSubmitButton")
+                             Next
+                             Press(f, "DeleteButton")
+                         End Sub)
+                Dim db As New ClassData
+                db.OpenDB()
+                db.ExecuteCommand("insert into SupplierClass(ClassName,ParentID) values('子类',1)")
+                db.CloseDB()
+                main.SupplierClassManageToolStripMenuItem.PerformClick()
+                Assert.Equal({"确定提交该数据？！", "不能把自已做为父类或子类！", "确定提交该数据？！", "不充许当前设置的父类在子类中！", "确定删除该数据？注意，如果该分类包含子类也将会删除！", "删除成功!"}, UI.Seen)
+                OnDialog(Sub(f)
+                             Press(f, "ShowButton")
+                             Assert.Equal(0, Grid(f).Rows.Count)
+                             Press(f, "ShowAllButton")
+                             Assert.Equal("无名供应商", Grid(f).Rows(0).Cells(1).Value)
+                         End Sub)
+                main.SupplierManageToolStripMenuItem.PerformClick()
+            End Sub)
     End Sub
 End Class
