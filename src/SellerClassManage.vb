@@ -190,6 +190,8 @@ Public Class SellerClassManage
             End If
             ' The tree is reloaded even after a failed command, so it always reflects the
             ' database.
+            ' Under Mono, clearing the tree raises AfterSelect and would load another class into the editor.
+            ClassTreeView.SelectedNode = Nothing
             ClassTreeView.Nodes.Clear()
             Call LoadClassTreeView("select * from SellerClass where ParentID=0 Order By InOrder,ClassName,ClassID")
             myobj.CloseDB()

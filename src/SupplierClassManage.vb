@@ -191,6 +191,8 @@ Public Class SupplierClassManage
             End If
             ' The tree is rebuilt whether or not the command succeeded, so it always shows what is
             ' stored.
+            ' Under Mono, clearing the tree raises AfterSelect and would load another class into the editor.
+            ClassTreeView.SelectedNode = Nothing
             Me.ClassTreeView.Nodes.Clear()
             LoadClassTreeView("select * from SupplierClass where ParentID=0 Order By InOrder,ClassName,ClassID", Nothing)
             obj.CloseDB()

@@ -281,6 +281,8 @@ Public Class UserClassManage
             Else
                 MsgBox("操作失败!")
             End If
+            ' Under Mono, clearing the tree raises AfterSelect and would load another class into the editor.
+            ClassTreeView.SelectedNode = Nothing
             ClassTreeView.Nodes.Clear()
             LoadClassTreeView("select * from UserClass where ParentID=0 Order By InOrder,ClassName,ClassID", Nothing)
             MyObj.CloseDB()

@@ -116,15 +116,16 @@ Public Class PartiesTests
     Private Shared Sub ClassJobs(f As Form, table As String)
         Dim tree As TreeView = C(f, "ClassTreeView")
         Press(f, "AddButton")
-        C(f, "ClassNameTextBox").Text = "新类别" : C(f, "InOrderTextBox").Text = "5"
+        C(f, "ClassNameTextBox").Text = "新类别"
         Press(f, "ClassSubmitButton")
         tree.SelectedNode = tree.Nodes.Cast(Of TreeNode)().First(Function(n) n.Text = "新类别")
         Press(f, "EditButton")
         C(f, "ParentIDSetCheckBox").Checked = True
-        C(f, "ClassComboBox").SelectedIndex = 0
+        C(f, "ClassComboBox").SelectedIndex = CType(C(f, "ClassComboBox").Items, ComboBox.ObjectCollection).Cast(Of item)().ToList().FindIndex(Function(i) i.value = "1")
         C(f, "ClassNameTextBox").Text = "改后类别"
         Press(f, "ClassSubmitButton")
         Assert.Equal("1", Scalar("select ParentID from " & table & " where ClassName='改后类别'"))
+        Assert.Equal(Scalar("select ClassID from " & table & " where ClassName='改后类别'"), C(f, "ClassIDTextBox").Text)
         Press(f, "ResetButton")
         Assert.Equal("", C(f, "ClassNameTextBox").Text)
         tree.SelectedNode = tree.Nodes(0).Nodes(0)
@@ -292,6 +293,7 @@ Public Class PartiesTests
                     OnDialog(Sub(f)
                                  Press(f, "AddButton")
                                  C(f, "ClassComboBox").SelectedIndex = If(TypeOf f Is SupplierClassManage, -1, 0)
+                                 C(f, If(TypeOf f Is SupplierClassManage, "ClassNameTextBox", "NameTextBox")).Text = ""
                                  If TypeOf f Is UserManage Then C(f, "UserNameTextBox").Text = "wang5" : C(f, "PasswordTextBox").Text = "abc123"
                                  Press(f, If(TypeOf f Is SupplierClassManage, "ClassSubmitButton", "SubmitButton"))
                              End Sub)
