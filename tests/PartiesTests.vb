@@ -91,25 +91,25 @@ Public Class PartiesTests
     <Fact>
     Public Sub SupplierAddEditDelete()
         Run(Sub()
-                   OnDialog(Sub(f) AddEditDelete(f, "SupplierMain", "东方批发"))
-                   Login("admin", "123").SupplierManageToolStripMenuItem.PerformClick()
-               End Sub)
+                OnDialog(Sub(f) AddEditDelete(f, "SupplierMain", "东方批发"))
+                Login("admin", "123").SupplierManageToolStripMenuItem.PerformClick()
+            End Sub)
     End Sub
 
     <Fact>
     Public Sub SellerAddEditDelete()
         Run(Sub()
-                   OnDialog(Sub(f) AddEditDelete(f, "SellerMain", "西城商行"))
-                   Login("admin", "123").SellerManageToolStripMenuItem.PerformClick()
-               End Sub)
+                OnDialog(Sub(f) AddEditDelete(f, "SellerMain", "西城商行"))
+                Login("admin", "123").SellerManageToolStripMenuItem.PerformClick()
+            End Sub)
     End Sub
 
     <Fact>
     Public Sub UserAddEditDelete()
         Run(Sub()
-                   OnDialog(Sub(f) AddEditDelete(f, "UserMain", "zhang3"))
-                   Login("admin", "123").UserManageToolStripMenuItem.PerformClick()
-               End Sub)
+                OnDialog(Sub(f) AddEditDelete(f, "UserMain", "zhang3"))
+                Login("admin", "123").UserManageToolStripMenuItem.PerformClick()
+            End Sub)
     End Sub
 
     ' Add, edit (moved under a parent), reset and delete on a class form.
@@ -138,25 +138,25 @@ Public Class PartiesTests
     <Fact>
     Public Sub SupplierClassAddEditResetDelete()
         Run(Sub()
-                   OnDialog(Sub(f) ClassJobs(f, "SupplierClass"))
-                   Login("admin", "123").SupplierClassManageToolStripMenuItem.PerformClick()
-               End Sub)
+                OnDialog(Sub(f) ClassJobs(f, "SupplierClass"))
+                Login("admin", "123").SupplierClassManageToolStripMenuItem.PerformClick()
+            End Sub)
     End Sub
 
     <Fact>
     Public Sub SellerClassAddEditResetDelete()
         Run(Sub()
-                   OnDialog(Sub(f) ClassJobs(f, "SellerClass"))
-                   Login("admin", "123").SellerClassManageToolStripMenuItem.PerformClick()
-               End Sub)
+                OnDialog(Sub(f) ClassJobs(f, "SellerClass"))
+                Login("admin", "123").SellerClassManageToolStripMenuItem.PerformClick()
+            End Sub)
     End Sub
 
     <Fact>
     Public Sub UserClassAddEditResetDelete()
         Run(Sub()
-                   OnDialog(Sub(f) ClassJobs(f, "UserClass"))
-                   Login("admin", "123").UserClassManageToolStripMenuItem.PerformClick()
-               End Sub)
+                OnDialog(Sub(f) ClassJobs(f, "UserClass"))
+                Login("admin", "123").UserClassManageToolStripMenuItem.PerformClick()
+            End Sub)
     End Sub
 
     ' Class tree, show, show all and the name/pinyin search, then the pinyin refresh and the Excel export.
@@ -183,25 +183,25 @@ Public Class PartiesTests
     <Fact>
     Public Sub SupplierBrowseSearchRefreshExport()
         Run(Sub()
-                   OnDialog(Sub(f) BrowseRefreshExport(f, "SupplierMain", "供应商"))
-                   Login("admin", "123").SupplierManageToolStripMenuItem.PerformClick()
-               End Sub)
+                OnDialog(Sub(f) BrowseRefreshExport(f, "SupplierMain", "供应商"))
+                Login("admin", "123").SupplierManageToolStripMenuItem.PerformClick()
+            End Sub)
     End Sub
 
     <Fact>
     Public Sub SellerBrowseSearchRefreshExport()
         Run(Sub()
-                   OnDialog(Sub(f) BrowseRefreshExport(f, "SellerMain", "代理商"))
-                   Login("admin", "123").SellerManageToolStripMenuItem.PerformClick()
-               End Sub)
+                OnDialog(Sub(f) BrowseRefreshExport(f, "SellerMain", "代理商"))
+                Login("admin", "123").SellerManageToolStripMenuItem.PerformClick()
+            End Sub)
     End Sub
 
     <Fact>
     Public Sub UserBrowseSearchRefreshExport()
         Run(Sub()
-                   OnDialog(Sub(f) BrowseRefreshExport(f, "UserMain", "用户"))
-                   Login("admin", "123").UserManageToolStripMenuItem.PerformClick()
-               End Sub)
+                OnDialog(Sub(f) BrowseRefreshExport(f, "UserMain", "用户"))
+                Login("admin", "123").UserManageToolStripMenuItem.PerformClick()
+            End Sub)
     End Sub
 
     ' A double-click on a row hands its ID back to the form whose `>>` opened the list.
@@ -221,28 +221,28 @@ Public Class PartiesTests
     <Fact>
     Public Sub PickSupplierAndOperatorForProductIn()
         Run(Sub()
-                   Dim main = Login("admin", "123")
-                   Dim supplier = Added("SupplierMain", "MyName"), creator = Added("UserMain", "UserName")
-                   main.ProductInButton.PerformClick()
-                   OnDialog(AddressOf Pick)
-                   OnDialog(AddressOf Pick)
-                   UI.Forms.ProductIn.SupplierManageShowButton.PerformClick()
-                   UI.Forms.ProductIn.UserManageShowButton.PerformClick()
-                   Assert.Equal(supplier, DirectCast(UI.Forms.ProductIn.SupplierComboBox.SelectedItem, item).value)
-                   Assert.Equal(creator, DirectCast(UI.Forms.ProductIn.CreatorComboBox.SelectedItem, item).value)
-               End Sub)
+                Dim main = Login("admin", "123")
+                Dim supplier = Added("SupplierMain", "MyName"), creator = Added("UserMain", "UserName")
+                main.ProductInButton.PerformClick()
+                OnDialog(AddressOf Pick)
+                OnDialog(AddressOf Pick)
+                UI.Forms.ProductIn.SupplierManageShowButton.PerformClick()
+                UI.Forms.ProductIn.UserManageShowButton.PerformClick()
+                Assert.Equal(supplier, DirectCast(UI.Forms.ProductIn.SupplierComboBox.SelectedItem, item).value)
+                Assert.Equal(creator, DirectCast(UI.Forms.ProductIn.CreatorComboBox.SelectedItem, item).value)
+            End Sub)
     End Sub
 
     <Fact>
     Public Sub PickSellerForProductOut()
         Run(Sub()
-                   Dim main = Login("admin", "123")
-                   Dim seller = Added("SellerMain", "MyName")
-                   main.ProductOutButton.PerformClick()
-                   OnDialog(AddressOf Pick)
-                   UI.Forms.ProductOut.SellerManageShowButton.PerformClick()
-                   Assert.Equal(seller, DirectCast(UI.Forms.ProductOut.SellerComboBox.SelectedItem, item).value)
-               End Sub)
+                Dim main = Login("admin", "123")
+                Dim seller = Added("SellerMain", "MyName")
+                main.ProductOutButton.PerformClick()
+                OnDialog(AddressOf Pick)
+                UI.Forms.ProductOut.SellerManageShowButton.PerformClick()
+                Assert.Equal(seller, DirectCast(UI.Forms.ProductOut.SellerComboBox.SelectedItem, item).value)
+            End Sub)
     End Sub
     <Fact>
     Public Sub PickForTheRecordForms()
