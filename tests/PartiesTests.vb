@@ -244,6 +244,27 @@ Public Class PartiesTests
                 Assert.Equal(seller, DirectCast(UI.Forms.ProductOut.SellerComboBox.SelectedItem, item).value)
             End Sub)
     End Sub
+    ' The `>>` beside the class tree opens the class form; a class added there shows in the list's tree on return.
+    <Fact>
+    Public Sub ClassFormFromTheListRefreshesItsTree()
+        Run(Sub()
+                Dim main = Login("admin", "123")
+                For Each item In {main.SupplierManageToolStripMenuItem, main.SellerManageToolStripMenuItem, main.UserManageToolStripMenuItem}
+                    OnDialog(Sub(f)
+                                 OnDialog(Sub(k)
+                                              Press(k, "AddButton")
+                                              C(k, "ClassNameTextBox").Text = "新类别"
+                                              Press(k, "ClassSubmitButton")
+                                          End Sub)
+                                 Press(f, f.GetType().Name.Replace("Manage", "ClassManageShowButton"))
+                                 Assert.Equal("新类别", DirectCast(C(f, "ClassTreeView"), TreeView).Nodes(0).Text)
+                             End Sub)
+                    item.PerformClick()
+                Next
+                Assert.Equal(String.Concat(Enumerable.Repeat("确定提交该数据？！操作成功!", 3)), String.Concat(UI.Seen))
+            End Sub)
+    End Sub
+
     <Fact>
     Public Sub PickForTheRecordForms()
         Run(Sub()
