@@ -111,6 +111,9 @@ Public Class StringPrintDocument : Inherits PrintDocument
         ' The base call raises PrintPage first, so any subscribed handlers draw before this
         ' content.
         MyBase.OnPrintPage(ev)
+        ' Mono's print graphics place text in points whatever the page unit, so there both text and lines
+        ' are drawn in points scaled to the 1/100 inch that the code counts in.
+        If Type.GetType("Mono.Runtime") IsNot Nothing Then ev.Graphics.PageUnit = GraphicsUnit.Point : ev.Graphics.ScaleTransform(0.72F, 0.72F)
 
         Dim Counter As Integer = 0  '计数器
         Dim X_Pos As Single = Modcon.LeftMargin + 10 'X轴从左边距加10个象素开始书写

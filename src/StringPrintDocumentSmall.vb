@@ -121,6 +121,9 @@ Public Class StringPrintDocumentSmall
     ''' </summary>
     Protected Overrides Sub OnPrintPage(ByVal ev As System.Drawing.Printing.PrintPageEventArgs)
         MyBase.OnPrintPage(ev)
+        ' Mono's print graphics place text in points whatever the page unit, so there both text and lines
+        ' are drawn in points scaled to the 1/100 inch that the code counts in.
+        If Type.GetType("Mono.Runtime") IsNot Nothing Then ev.Graphics.PageUnit = GraphicsUnit.Point : ev.Graphics.ScaleTransform(0.72F, 0.72F)
         Dim LineIndex As Integer = 0
 
         Dim HeadStringFormat As StringFormat
