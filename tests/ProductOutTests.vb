@@ -340,7 +340,21 @@ Public Class ProductOutTests
                                End Sub)
                    f.UserManageShowButton.PerformClick()
                    Assert.Equal("默认用户类别:无名用户-NoName", f.CreatorComboBox.Text)
-                   Assert.Empty(UI.Seen)
+                   f.ProductClassManageShowButton.PerformClick()
+                   f.ProductManageShowButton.PerformClick()
+                   Assert.Equal({"[商品类别管理", "[商品管理"}, From t In UI.Seen Select t.Split("-"c)(0))
+                   Assert.Equal("默认商品类别", f.ClassTreeView.Nodes(0).Text)
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub HelpLabelsExplainThePriceRuleAndTheLevel()
+        UI.Run(Sub()
+                   Dim f = Open()
+                   Raise(f.Label8, "OnClick", EventArgs.Empty)
+                   Raise(f.Label15, "OnClick", EventArgs.Empty)
+                   Assert.StartsWith("关于价格优先采用：", UI.Seen(0))
+                   Assert.StartsWith("出库商品分解(拆卸)级数：", UI.Seen(1))
                End Sub)
     End Sub
 
