@@ -104,6 +104,7 @@ Friend Module UI
                 f.BeginInvoke(Sub()
                                   action(f)
                                   If Not f.IsDisposed AndAlso f.Visible Then f.Close()
+                                  Handled.Remove(f)
                               End Sub)
             Else
                 Seen.Add("[" & f.Text & "]")
