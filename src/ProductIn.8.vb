@@ -40,7 +40,7 @@ Partial Public Class ProductIn
         End If
 
         '准备大纸上面的
-        ContentBig1_Print = CompanyName & "入库单"
+        ContentBig1_Print = Modcon.CompanyName & "入库单"
         ContentBig1Rows = 2
         ListAccessDescribe = InStringFormat(ListDescribeComboBox.Text)
         ContentBig2 = "单号：" & PLID & "  打印时间：" & Now.ToString("yyyy-MM-dd HH:mm:ss") & "" + vbLf
@@ -62,7 +62,7 @@ Partial Public Class ProductIn
                     ' With no matching supplier row, the blank placeholder line built above is
                     ' printed instead.
                     If Mydata.Read Then
-                        ContentBig1_Print = CompanyName & "入库单"
+                        ContentBig1_Print = Modcon.CompanyName & "入库单"
                         ContentBig2 = "单号：" & PLID & "  打印时间：" & Now.ToString("yyyy-MM-dd HH:mm:ss") & "" + vbLf
                         ContentBig2 = ContentBig2 & "供应商：" & Mydata!MyName.ToString & " 联系人：" & Mydata!ContactName.ToString & " 客户电话：" & Mydata!Telephone.ToString & " 地址：" & Mydata!Address.ToString & "" + vbLf
 
@@ -226,7 +226,7 @@ Partial Public Class ProductIn
             End If
         End If
         '准备小票上面的
-        ContentSmall1_Print = CompanyName
+        ContentSmall1_Print = Modcon.CompanyName
         ContentSmall1Rows = 1
         ListAccessDescribe = InStringFormat(ListDescribeComboBox.Text)
         ContentSmall2 = "单号" & PLID & " 操作" & CreatorID + vbLf
