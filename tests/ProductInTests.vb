@@ -184,4 +184,80 @@ Public Class ProductInTests
                    Assert.Equal(1, CInt(Sql("select StoreType from ProductInList").Rows(0)(0)))
                End Sub)
     End Sub
+
+    Private Shared Function Names(form As ProductIn) As String()
+        Return (From r In form.ProductDataGridView.Rows.Cast(Of DataGridViewRow)() Select CStr(r.Cells("商品名称").Value)).ToArray()
+    End Function
+
+    <Fact>
+    Public Sub ProductsAreFoundByClassFiltersAndLiveSearch()
+        UI.Run(Sub()
+                   Dim form = Open()
+                   Sql("update ProductMain set IsValid=0 where ID=2")
+                   form.ClassTreeView.SelectedNode = form.ClassTreeView.Nodes(0)
+                   Assert.Equal({"螺丝刀"}, Names(form))
+                   form.ShowAllButton.PerformClick()
+                   Assert.Equal({"螺丝刀", "扳手"}, Names(form))
+                   form.ByBarcodeTextBox.Text = "6902"
+                   Assert.Equal({"扳手"}, Names(form))
+                   Raise(form, "OnKeyUp", New KeyEventArgs(Keys.F5))
+                   Assert.Equal("", form.ByBarcodeTextBox.Text)
+                   Sql("update ProductMain set IsValid=1 where ID=2")
+                   form.ByNameTextBox.Text = "B M2"
+                   Assert.Equal({"扳手"}, Names(form))
+                   form.ByIDTextBox.Text = "1"
+                   Assert.Equal({"螺丝刀"}, Names(form))
+                   form.ByPriceInCheckBox.Checked = True
+                   form.ByPriceInTextBox1.Text = "20"
+                   form.ByPriceInTextBox2.Text = "40"
+                   form.ShowButton.PerformClick()
+                   Assert.Equal({"扳手"}, Names(form))
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub ALineIsRemovedAndTheListClearedOnYes()
+        UI.Run(Sub()
+                   Dim form = Open()
+                   AddBoth(form)
+                   form.ProductInDataGridView.CurrentCell = form.ProductInDataGridView.Rows(0).Cells(0)
+                   form.DeleteProductInButton.PerformClick()
+                   Assert.Equal({"2×2@30"}, Lines(form.ProductInDataGridView))
+                   Assert.StartsWith("共 1 种  2 件", form.ProductCountLabel.Text)
+                   UI.Replies.Enqueue(DialogResult.No)
+                   form.ClearProductButton.PerformClick()
+                   Assert.Equal(1, form.ProductInDataGridView.Rows.Count)
+                   UI.Replies.Enqueue(DialogResult.Yes)
+                   form.ClearProductButton.PerformClick()
+                   Assert.Equal(0, form.ProductInDataGridView.Rows.Count)
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub SupplierAndOperatorPickedWithTheirButtonsGoOnTheList()
+        UI.Run(Sub()
+                   Dim form = Open()
+                   Sql("insert into SupplierMain (MyName,ClassID,UserLevel,ContactName,Telephone,Address) values ('东方批发',1,1,'王','1','路')")
+                   Sql("insert into UserMain (ClassID,UserName,UserPassWord,UserLevel,ContactName) values (1,'zhang3','123',3,'张三')")
+                   UI.OnDialog(Sub(f)
+                                   Dim m = DirectCast(f, SupplierManage)
+                                   m.ShowAllButton.PerformClick()
+                                   DoubleClick(m.SupplierDataGridView, m.SupplierDataGridView.Rows.Cast(Of DataGridViewRow)().First(Function(r) CStr(r.Cells(0).Value) = "2").Index)
+                               End Sub)
+                   form.SupplierManageShowButton.PerformClick()
+                   UI.OnDialog(Sub(f)
+                                   Dim m = DirectCast(f, UserManage)
+                                   m.ShowAllButton.PerformClick()
+                                   DoubleClick(m.UserDataGridView, m.UserDataGridView.Rows.Cast(Of DataGridViewRow)().First(Function(r) CStr(r.Cells(0).Value) = "2").Index)
+                               End Sub)
+                   form.UserManageShowButton.PerformClick()
+                   Assert.Contains("东方批发", form.SupplierComboBox.Text)
+                   Assert.Contains("zhang3", form.CreatorComboBox.Text)
+                   AddBoth(form)
+                   UI.Replies.Enqueue(DialogResult.OK) : UI.Replies.Enqueue(DialogResult.OK) : UI.Replies.Enqueue(DialogResult.No)
+                   form.InSubmitButton.PerformClick()
+                   Dim list = Sql("select CreatorID,SupplierID from ProductInList").Rows(0)
+                   Assert.Equal({2, 2}, {CInt(list(0)), CInt(list(1))})
+               End Sub)
+    End Sub
 End Class
