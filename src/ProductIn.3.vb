@@ -361,9 +361,9 @@ Partial Public Class ProductIn
                 Creator = TryCast(CreatorComboBox.Items(CreatorComboBox.SelectedIndex), item)
                 If Not Creator Is Nothing Then
                     describeEx &= " And B.CreatorID=" & CInt(Creator.value)
-                Else
-                    describeEx &= " And B.CreatorID=" & UserID
                 End If
+            Else
+                describeEx &= " And B.CreatorID=" & UserID
             End If
         End If
         SupplierDescribeCheckBox.ForeColor = System.Drawing.Color.Black

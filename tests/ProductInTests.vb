@@ -260,4 +260,62 @@ Public Class ProductInTests
                    Assert.Equal({2, 2}, {CInt(list(0)), CInt(list(1))})
                End Sub)
     End Sub
+
+    <Fact>
+    Public Sub AnAssembledProductConsumesItsParts()
+        UI.Run(Sub()
+                   Dim form = Open()
+                   Sql("insert into ProductInListDraft (CreatorID,SupplierID,RecordTime,MyDescribe,MakeUpLevel,MakeUpLevelDepth,StoreType) values(1,1,Now(),'',0,0,0)")
+                   Sql("insert into ProductInDraft (ProductID,InPrice,InNum,ProductInListID,RecordTime,IsValid,MyDescribe,MakeUpLevel,MakeUpLevelDepth,StoreType) values(1,12.5,2,1,Now(),1,'',0,0,0)")
+                   Sql("insert into ProductInDraft (ProductID,InPrice,InNum,ProductInListID,RecordTime,IsValid,MyDescribe,MakeUpLevel,MakeUpLevelDepth,StoreType) values(2,30,1,1,Now(),1,'',0,0,0)")
+                   Sql("insert into ProductMain (Barcode,ClassID,MyName,Unit,StoreNum,PriceIn,PriceOut,RecordTime,IsValid,MakeUpType,MakeUpList) values ('6903',1,'工具套装','套',0,60,90,Now(),1,1,'1')")
+                   form.MakeUpLevelComboBox.Text = "1"
+                   form.ShowAllButton.PerformClick()
+                   Answer(Nothing, "2")
+                   DoubleClick(form.ProductDataGridView, 2)
+                   UI.Replies.Enqueue(DialogResult.OK) : UI.Replies.Enqueue(DialogResult.OK) : UI.Replies.Enqueue(DialogResult.No)
+                   form.InSubmitButton.PerformClick()
+                   Assert.Equal({"1", "-2", "2"}, From r In Sql("select StoreNum from ProductMain order by ID").Rows.Cast(Of DataRow)() Select CStr(r(0)))
+                   Assert.Equal("1 9 入库单号:1 的组成消耗", String.Join(" ", Sql("select ProductInListID,IsValid,MyDescribe from ProductOutList").Rows(0).ItemArray))
+                   Assert.Equal({"1 4 9", "2 2 9"}, From r In Sql("select ProductID,OutNum,IsValid from ProductOut order by ProductID").Rows.Cast(Of DataRow)() Select String.Join(" ", r.ItemArray))
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub ClickingShowsThePictureAndMarksAPriceOffTheProducts()
+        UI.Run(Sub()
+                   Dim form = Open()
+                   Dim png As New IO.MemoryStream
+                   Dim bmp As New Drawing.Bitmap(4, 4)
+                   bmp.Save(png, Drawing.Imaging.ImageFormat.Png)
+                   Dim data As New ClassData
+                   data.OpenDB()
+                   data.ExecuteCommandEx_Picture("update ProductMain set MyPicture=@pic where ID=1", "@pic", png.ToArray())
+                   data.CloseDB()
+                   form.ShowAllButton.PerformClick()
+                   Answer("11", "1")
+                   DoubleClick(form.ProductDataGridView, 0)
+                   Raise(form.ProductDataGridView, "OnMouseClick", New MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0))
+                   Assert.NotNull(form.ProductPictureBox.Image)
+                   Raise(form.ProductInDataGridView, "OnMouseClick", New MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0))
+                   Assert.Equal(Drawing.Color.Red, form.ByPriceInRadioButton.ForeColor)
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub WithNoOperatorChosenTheNoteIsRecalledFromTheUsersOwnLists()
+        UI.Run(Sub()
+                   Dim form = Open()
+                   For Each creator In {1, 2}
+                       Sql("insert into ProductInList (CreatorID,SupplierID,RecordTime,MyDescribe,MakeUpLevel,MakeUpLevelDepth,IsValid,StoreType) values(" & creator & ",1,Now()+" & creator & ",'',0,0,1,0)")
+                       Sql("insert into ProductIn (ProductID,InPrice,InNum,ProductInListID,RecordTime,IsValid,MyDescribe,MakeUpLevel,MakeUpLevelDepth,StoreType) values(1,12.5,1," & creator & ",Now(),1,'note of " & creator & "',0,0,0)")
+                   Next
+                   form.CreatorDescribeCheckBox.Checked = True
+                   form.ShowAllButton.PerformClick()
+                   Dim note = ""
+                   UI.OnDialog(Sub(f) note = DirectCast(f, ProductInMsgbox).DescribeTextBox.Text)
+                   DoubleClick(form.ProductDataGridView, 0)
+                   Assert.Equal("note of " & Modcon.UserID, note)
+               End Sub)
+    End Sub
 End Class
