@@ -53,17 +53,8 @@ Public Class ProductOutTests
         Raise(f.ByBarcodeTextBox, "OnKeyPress", New KeyPressEventArgs(ChrW(13)))
     End Sub
 
-    ' Lets the harness's watch tick, so that it sees a dialog closed before the same dialog opens again.
-    Private Shared Sub Pump()
-        Dim t = Now.AddMilliseconds(150)
-        While Now < t
-            Application.DoEvents()
-        End While
-    End Sub
-
     ' Double-clicks the first found product and answers ProductOutMsgbox with this price and quantity.
     Private Shared Sub AddByDoubleClick(f As ProductOut, price As String, num As String)
-        Pump()
         f.ClassTreeView.SelectedNode = f.ClassTreeView.Nodes(0)
         UI.OnDialog(Sub(m)
                         Dim b = DirectCast(m, ProductOutMsgbox)
@@ -152,8 +143,7 @@ Public Class ProductOutTests
                    AddByDoubleClick(f, Nothing, "2")
                    Assert.Equal("1|测试笔|8|2|16", Cells(f, 0))
                    ' The same dialog opens again for the next product, with that product's price.
-                   Pump()
-                   UI.OnDialog(Sub(m) DirectCast(m, ProductOutMsgbox).SubmitButton.PerformClick())
+                              UI.OnDialog(Sub(m) DirectCast(m, ProductOutMsgbox).SubmitButton.PerformClick())
                    DoubleClickRow(f.ProductDataGridView, 1)
                    Assert.Equal("2|测试尺|12|1|12", Cells(f, 1))
                    Assert.Contains("总价格为 ￥28.00 元  大写：贰拾捌元整", f.ProductCountLabel.Text)
