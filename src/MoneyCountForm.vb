@@ -17,7 +17,7 @@ Public Class MoneyCountForm
         Me.InPutMoneyTextBox.Focus()
         ' Lets Esc close the form, as the hint label says.
         Me.CancelButton = CloseButton
-        Me.Text = "金额结算(找零)-" & CompanyName & "-" & SoftInfo
+        Me.Text = "金额结算(找零)-" & Modcon.CompanyName & "-" & SoftInfo
         Me.InPutMoneyTextBox.Focus()
 
     End Sub

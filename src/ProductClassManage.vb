@@ -15,7 +15,7 @@ Public Class ProductClassManage
         AddButton.Enabled = RoleCheck(UserLevel, "ClassAdd")
         EditButton.Enabled = RoleCheck(UserLevel, "ClassEdit")
         DeleteButton.Enabled = RoleCheck(UserLevel, "ClassDelete")
-        Me.Text = "商品类别管理-" & CompanyName & "-" & SoftInfo
+        Me.Text = "商品类别管理-" & Modcon.CompanyName & "-" & SoftInfo
     End Sub
 
     '显示树状列表的内容

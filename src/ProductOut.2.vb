@@ -189,7 +189,7 @@ Partial Public Class ProductOut
             PackageNumCheckBox.Checked = False
         End If
 
-        Me.Text = "商品出库-" & CompanyName & "-" & SoftInfo
+        Me.Text = "商品出库-" & Modcon.CompanyName & "-" & SoftInfo
 
     End Sub
 
