@@ -70,8 +70,10 @@ Partial Public Class ProductInManage
                             Me.ProductInDataGridView.Rows(i).Cells("入库价").Value = ((InNumFormat(Me.ProductInDataGridView.Rows(i).Cells("入库数量").Value) * InNumFormat(Me.ProductInDataGridView.Rows(i).Cells("入库价").Value)) + (InNumFormat(Me.ProductInDataGridView.Rows(n).Cells("入库数量").Value) * InNumFormat(Me.ProductInDataGridView.Rows(n).Cells("入库价").Value))) / (InNumFormat(Me.ProductInDataGridView.Rows(i).Cells("入库数量").Value) + InNumFormat(Me.ProductInDataGridView.Rows(n).Cells("入库数量").Value))
                             Me.ProductInDataGridView.Rows(i).Cells("入库数量").Value = Me.ProductInDataGridView.Rows(i).Cells("入库数量").Value + Me.ProductInDataGridView.Rows(n).Cells("入库数量").Value
                             ' The row is removed only after every read from it, and the next row
-                            ' then shifts down into index n.
-                            Me.ProductInDataGridView.Rows.Remove(Me.ProductInDataGridView.Rows(n))
+                            ' then shifts down into index n. It is deleted from the bound view, as
+                            ' Rows.Remove does on Windows: under Mono that drops the last row shown.
+                            ' The other merges below remove their rows the same way.
+                            Me.ProductInDataGridView.Rows(n).DataBoundItem.Delete()
                             NowRowNum = NowRowNum - 1
                             ' Stepping n back makes the loop re-examine the row that just moved
                             ' into this index.
@@ -164,7 +166,7 @@ Partial Public Class ProductInManage
                             Me.ProductInDataGridView.Rows(i).Cells("小计").Value = Me.ProductInDataGridView.Rows(i).Cells("小计").Value + Me.ProductInDataGridView.Rows(n).Cells("小计").Value
                             Me.ProductInDataGridView.Rows(i).Cells("入库价").Value = ((InNumFormat(Me.ProductInDataGridView.Rows(i).Cells("入库数量").Value) * InNumFormat(Me.ProductInDataGridView.Rows(i).Cells("入库价").Value)) + (InNumFormat(Me.ProductInDataGridView.Rows(n).Cells("入库数量").Value) * InNumFormat(Me.ProductInDataGridView.Rows(n).Cells("入库价").Value))) / (InNumFormat(Me.ProductInDataGridView.Rows(i).Cells("入库数量").Value) + InNumFormat(Me.ProductInDataGridView.Rows(n).Cells("入库数量").Value))
                             Me.ProductInDataGridView.Rows(i).Cells("入库数量").Value = Me.ProductInDataGridView.Rows(i).Cells("入库数量").Value + Me.ProductInDataGridView.Rows(n).Cells("入库数量").Value
-                            Me.ProductInDataGridView.Rows.Remove(Me.ProductInDataGridView.Rows(n))
+                            Me.ProductInDataGridView.Rows(n).DataBoundItem.Delete()
                             NowRowNum = NowRowNum - 1
                             n = n - 1
                             Exit For
@@ -258,7 +260,7 @@ Partial Public Class ProductInManage
                             Me.ProductInDataGridView.Rows(i).Cells("小计").Value = Me.ProductInDataGridView.Rows(i).Cells("小计").Value + Me.ProductInDataGridView.Rows(n).Cells("小计").Value
                             Me.ProductInDataGridView.Rows(i).Cells("入库价").Value = ((InNumFormat(Me.ProductInDataGridView.Rows(i).Cells("入库数量").Value) * InNumFormat(Me.ProductInDataGridView.Rows(i).Cells("入库价").Value)) + (InNumFormat(Me.ProductInDataGridView.Rows(n).Cells("入库数量").Value) * InNumFormat(Me.ProductInDataGridView.Rows(n).Cells("入库价").Value))) / (InNumFormat(Me.ProductInDataGridView.Rows(i).Cells("入库数量").Value) + InNumFormat(Me.ProductInDataGridView.Rows(n).Cells("入库数量").Value))
                             Me.ProductInDataGridView.Rows(i).Cells("入库数量").Value = Me.ProductInDataGridView.Rows(i).Cells("入库数量").Value + Me.ProductInDataGridView.Rows(n).Cells("入库数量").Value
-                            Me.ProductInDataGridView.Rows.Remove(Me.ProductInDataGridView.Rows(n))
+                            Me.ProductInDataGridView.Rows(n).DataBoundItem.Delete()
                             NowRowNum = NowRowNum - 1
                             n = n - 1
                             Exit For

@@ -51,7 +51,7 @@ Partial Public Class ProductInManage
                         ' The quantity must be summed only after the price line above, which still
                         ' needs row j's quantity before the merge.
                         ProductInDataGridView.Rows(j).Cells.Item("入库数量").Value = ProductInDataGridView.Rows(j).Cells.Item("入库数量").Value + ProductInDataGridView.Rows(i).Cells.Item("入库数量").Value
-                        ProductInDataGridView.Rows.Remove(ProductInDataGridView.Rows(i))
+                        ProductInDataGridView.Rows(i).DataBoundItem.Delete()
                         k = k - 1
                         ' The row that follows slides into index i after the removal, so i is
                         ' stepped back to check it again.
@@ -268,7 +268,7 @@ Partial Public Class ProductInManage
                         ProductInDataGridView.Rows(j).Cells.Item("小计").Value = ProductInDataGridView.Rows(j).Cells.Item("小计").Value + ProductInDataGridView.Rows(i).Cells.Item("小计").Value
                         ProductInDataGridView.Rows(j).Cells.Item("入库价").Value = ((ModFunction.InNumFormat(ProductInDataGridView.Rows(j).Cells.Item("入库数量").Value) * ModFunction.InNumFormat(ProductInDataGridView.Rows(j).Cells.Item("入库价").Value)) + (ModFunction.InNumFormat(ProductInDataGridView.Rows(i).Cells.Item("入库数量").Value) * ModFunction.InNumFormat(ProductInDataGridView.Rows(i).Cells.Item("入库价").Value))) / (ModFunction.InNumFormat(ProductInDataGridView.Rows(j).Cells.Item("入库数量").Value) + ModFunction.InNumFormat(ProductInDataGridView.Rows(i).Cells.Item("入库数量").Value))
                         ProductInDataGridView.Rows(j).Cells.Item("入库数量").Value = ProductInDataGridView.Rows(j).Cells.Item("入库数量").Value + ProductInDataGridView.Rows(i).Cells.Item("入库数量").Value
-                        ProductInDataGridView.Rows.Remove(ProductInDataGridView.Rows(i))
+                        ProductInDataGridView.Rows(i).DataBoundItem.Delete()
                         k = k - 1
                         i = i - 1
                         Exit For

@@ -51,7 +51,7 @@ Partial Public Class ProductInManage
                         ProductInDataGridView.Rows(j).Cells("入库数量").Value = ProductInDataGridView.Rows(j).Cells("入库数量").Value + ProductInDataGridView.Rows(i).Cells("入库数量").Value
                         ' Removing row i slides the next row into index i; decrementing i makes
                         ' the loop's step revisit that index.
-                        ProductInDataGridView.Rows.Remove(ProductInDataGridView.Rows.Item(i))
+                        ProductInDataGridView.Rows.Item(i).DataBoundItem.Delete()
                         ' current_row tracks the last valid index, since the loop's upper bound
                         ' was fixed when the loop began.
                         current_row -= 1
@@ -152,7 +152,7 @@ Partial Public Class ProductInManage
                         ProductInDataGridView.Rows(j).Cells("入库价").Value = ((InNumFormat(ProductInDataGridView.Rows(j).Cells("入库数量").Value) * InNumFormat(ProductInDataGridView.Rows(j).Cells("入库价").Value)) + (InNumFormat(ProductInDataGridView.Rows(i).Cells("入库数量").Value) * InNumFormat(ProductInDataGridView.Rows(i).Cells("入库价").Value))) / (InNumFormat(ProductInDataGridView.Rows(j).Cells("入库数量").Value) + InNumFormat(ProductInDataGridView.Rows(i).Cells("入库数量").Value))
                         ProductInDataGridView.Rows(j).Cells("入库数量").Value = ProductInDataGridView.Rows(j).Cells("入库数量").Value + ProductInDataGridView.Rows(i).Cells("入库数量").Value
                         ' The row after i moves into index i; i -= 1 rechecks that index.
-                        ProductInDataGridView.Rows.Remove(ProductInDataGridView.Rows.Item(i))
+                        ProductInDataGridView.Rows.Item(i).DataBoundItem.Delete()
                         current_row -= 1
                         i -= 1
                         Exit For
@@ -247,7 +247,7 @@ Partial Public Class ProductInManage
                         ProductInDataGridView.Rows(j).Cells("入库价").Value = ((InNumFormat(ProductInDataGridView.Rows(j).Cells("入库数量").Value) * InNumFormat(ProductInDataGridView.Rows(j).Cells("入库价").Value)) + (InNumFormat(ProductInDataGridView.Rows(i).Cells("入库数量").Value) * InNumFormat(ProductInDataGridView.Rows(i).Cells("入库价").Value))) / (InNumFormat(ProductInDataGridView.Rows(j).Cells("入库数量").Value) + InNumFormat(ProductInDataGridView.Rows(i).Cells("入库数量").Value))
                         ProductInDataGridView.Rows(j).Cells("入库数量").Value = ProductInDataGridView.Rows(j).Cells("入库数量").Value + ProductInDataGridView.Rows(i).Cells("入库数量").Value
                         ' The row after i moves into index i; i -= 1 rechecks that index.
-                        ProductInDataGridView.Rows.Remove(ProductInDataGridView.Rows.Item(i))
+                        ProductInDataGridView.Rows.Item(i).DataBoundItem.Delete()
                         current_row -= 1
                         i -= 1
                         Exit For

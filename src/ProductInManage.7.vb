@@ -53,7 +53,7 @@ Partial Public Class ProductInManage
                             ProductInDataGridView.Rows(Count1).Cells("入库数量").Value = ProductInDataGridView.Rows(Count1).Cells("入库数量").Value + ProductInDataGridView.Rows(i).Cells("入库数量").Value
 
                             ' The row that followed slides into index i after this removal.
-                            ProductInDataGridView.Rows.Remove(ProductInDataGridView.Rows(i))
+                            ProductInDataGridView.Rows(i).DataBoundItem.Delete()
                             RowCount = RowCount - 1
 
                             ' Step back so the Next revisits index i, which now holds the row that
@@ -174,7 +174,7 @@ Partial Public Class ProductInManage
                             InNumFormat(ProductInDataGridView.Rows(i).Cells("入库数量").Value) * InNumFormat(ProductInDataGridView.Rows(i).Cells("入库价").Value)) / (InNumFormat(ProductInDataGridView.Rows(Count1).Cells("入库数量").Value) + InNumFormat(ProductInDataGridView.Rows(i).Cells("入库数量").Value))
                             ProductInDataGridView.Rows(Count1).Cells("入库数量").Value = ProductInDataGridView.Rows(Count1).Cells("入库数量").Value + ProductInDataGridView.Rows(i).Cells("入库数量").Value
 
-                            ProductInDataGridView.Rows.Remove(ProductInDataGridView.Rows(i))
+                            ProductInDataGridView.Rows(i).DataBoundItem.Delete()
                             RowCount = RowCount - 1
 
                             i = i - 1
@@ -251,7 +251,8 @@ Partial Public Class ProductInManage
             Exit Sub
         End If
 
-        ProductInDataGridView.Rows.RemoveAt(ProductInDataGridView.CurrentRow.Index)
+        ' Deleted from the bound view, as RemoveAt does on Windows (under Mono RemoveAt drops the last row shown).
+        ProductInDataGridView.CurrentRow.DataBoundItem.Delete()
         ProductCount()
     End Sub
 
@@ -305,7 +306,7 @@ Partial Public Class ProductInManage
                         InNumFormat(ProductInDataGridView.Rows(i).Cells("入库数量").Value) * InNumFormat(ProductInDataGridView.Rows(i).Cells("入库价").Value)) / (InNumFormat(ProductInDataGridView.Rows(Count1).Cells("入库数量").Value) + InNumFormat(ProductInDataGridView.Rows(i).Cells("入库数量").Value))
                         ProductInDataGridView.Rows(Count1).Cells("入库数量").Value = ProductInDataGridView.Rows(Count1).Cells("入库数量").Value + ProductInDataGridView.Rows(i).Cells("入库数量").Value
 
-                        ProductInDataGridView.Rows.Remove(ProductInDataGridView.Rows(i))
+                        ProductInDataGridView.Rows(i).DataBoundItem.Delete()
                         RowCount = RowCount - 1
 
                         i = i - 1

@@ -50,7 +50,7 @@ Partial Public Class ProductInManage
                         ProductInDataGridView.Rows(j).Cells("入库数量").Value += ProductInDataGridView.Rows(i).Cells("入库数量").Value
                         ' Removing row i shifts every later row up by one, so index i now holds
                         ' the next unvisited row.
-                        ProductInDataGridView.Rows.Remove(ProductInDataGridView.Rows(i))
+                        ProductInDataGridView.Rows(i).DataBoundItem.Delete()
                         intLastRowIndex -= 1
                         ' Step i back so the Next re-examines the row that slid into position i
                         ' instead of skipping it.
@@ -138,7 +138,7 @@ Partial Public Class ProductInManage
                         ProductInDataGridView.Rows(j).Cells("入库数量").Value += ProductInDataGridView.Rows(i).Cells("入库数量").Value
                         ' Same shift as in the category merge; the i -= 1 and limit check below
                         ' depend on it.
-                        ProductInDataGridView.Rows.Remove(ProductInDataGridView.Rows(i))
+                        ProductInDataGridView.Rows(i).DataBoundItem.Delete()
                         intLastRowIndex -= 1
                         i -= 1
                         Exit For '只进行第一次相等的即中止
@@ -228,7 +228,7 @@ Partial Public Class ProductInManage
                             ProductInDataGridView.Rows(j).Cells("入库价").Value = (InNumFormat(ProductInDataGridView.Rows(j).Cells("入库数量").Value) * InNumFormat(ProductInDataGridView.Rows(j).Cells("入库价").Value) + InNumFormat(ProductInDataGridView.Rows(i).Cells("入库数量").Value) * InNumFormat(ProductInDataGridView.Rows(i).Cells("入库价").Value)) / (InNumFormat(ProductInDataGridView.Rows(j).Cells("入库数量").Value) + InNumFormat(ProductInDataGridView.Rows(i).Cells("入库数量").Value))
                             '数量累加入前项
                             ProductInDataGridView.Rows(j).Cells("入库数量").Value += ProductInDataGridView.Rows(i).Cells("入库数量").Value
-                            ProductInDataGridView.Rows.Remove(ProductInDataGridView.Rows(i))
+                            ProductInDataGridView.Rows(i).DataBoundItem.Delete()
                             intLastRowIndex -= 1
                             i -= 1
                             Exit For '只进行第一次相等的即中止
