@@ -229,7 +229,6 @@ Public Class ProductInManageTests
                    f.EditListAccessDescribeButton.PerformClick()
                    Assert.Equal({"到货", "到货", ""}, Rows(f, "库单备注"))
                    Assert.Equal("到货|", Scalar("select MyDescribe & '|' & (select MyDescribe from ProductInList where ID=2) from ProductInList where ID=1"))
-                   UI.Forms.ListAccessDescribe.Dispose() ' a new dialog each time, so that the test's helper sees it open
                    UI.OnDialog(Sub(d)
                                    DirectCast(d, Global.ZalmeLia.Dialogs.ListAccessDescribe).DescribeTextBox.Text = "已结"
                                    DirectCast(d, Global.ZalmeLia.Dialogs.ListAccessDescribe).SubmitButton.PerformClick()
@@ -237,7 +236,6 @@ Public Class ProductInManageTests
                    f.EditAllListAccessDescribeButton.PerformClick()
                    Assert.Equal({"确定批量编辑当前库单备注？？！", "成功更新数据库里的  2 张入库单！可刷新显示新状态。"}, UI.Seen)
                    Assert.Equal("2", Scalar("select count(*) from ProductInList where MyDescribe='已结'"))
-                   UI.Forms.ListAccessDescribe.Dispose() ' a new dialog each time, so that the test's helper sees it open
                    UI.OnDialog(Sub(d) DirectCast(d, Global.ZalmeLia.Dialogs.ListAccessDescribe).CancleButton.PerformClick())
                    f.EditListAccessDescribeButton.PerformClick()
                    Assert.Equal("2", Scalar("select count(*) from ProductInList where MyDescribe='已结'"))
