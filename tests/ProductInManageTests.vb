@@ -4,8 +4,8 @@ Imports System.Reflection
 
 Public Class ProductInManageTests
 
-    ' Logs in as admin, adds the named products, suppliers and operators (fixed test rows; "@2" puts a party in
-    ' a second class) and records each list through ProductIn: "supplier/operator;product,price,quantity[,store];...".
+    ' Logs in as admin, adds the named products, suppliers and operators (fixed test rows; an operator's name
+    ' starts with 操作, "@2" puts a party in a second class) and records each list through ProductIn: "supplier/operator;product,price,quantity[,store];...".
     ' Returns the goods-in form opened from the main window's menu, its query set to today.
     Private Shared Function Prepare(ParamArray lists() As String) As ProductInManage
         Dim login = UI.StartProgram()
