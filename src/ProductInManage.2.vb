@@ -96,13 +96,12 @@ Partial Public Class ProductInManage
         Sql = Sql + " And (" + WhereStr + ") And A.InNum>0 "
 
         If ByDateCheckBox.Checked = True Then
-            ' Both branches build the same range and differ only in the date delimiter. Both
-            ' bounds are midnight, so a record timed later on the end date falls outside the
-            ' range.
+            ' Both branches build the same range and differ only in the date delimiter. The range
+            ' runs from midnight of the start date to the last second of the end date.
             If Modcon.SoftVersion = True Then
-                Sql = Sql + " And A.RecordTime Between '" & ByDateTimePicker1.Value.ToString("yyyy-MM-dd '00:00:00'") + "' and '" & ByDateTimePicker2.Value.ToString("yyyy-MM-dd '00:00:00'") + "'"
+                Sql = Sql + " And A.RecordTime Between '" & ByDateTimePicker1.Value.ToString("yyyy-MM-dd '00:00:00'") + "' and '" & ByDateTimePicker2.Value.ToString("yyyy-MM-dd '23:59:59'") + "'"
             Else
-                Sql = Sql + " And A.RecordTime Between #" & ByDateTimePicker1.Value.ToString("yyyy-MM-dd '00:00:00'") + "# and #" & ByDateTimePicker2.Value.ToString("yyyy-MM-dd '00:00:00'") + "#"
+                Sql = Sql + " And A.RecordTime Between #" & ByDateTimePicker1.Value.ToString("yyyy-MM-dd '00:00:00'") + "# and #" & ByDateTimePicker2.Value.ToString("yyyy-MM-dd '23:59:59'") + "#"
             End If
         End If
         If ByListCheckBox.Checked = True Then

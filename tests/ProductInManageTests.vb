@@ -109,6 +109,7 @@ Public Class ProductInManageTests
         UI.Run(Sub()
                    Dim f = Prepare("甲商;笔,2,10;纸,3,5", "乙商;笔,2.5,4", "甲商;纸,4,1")
                    Execute("update ProductIn set RecordTime=#" & Now.AddDays(-10).ToString("yyyy-MM-dd HH:mm:ss") & "# where ProductInListID=3")
+                   f.ByDateTimePicker2.Value = Now
                    f.ShowButton.PerformClick()
                    Assert.Equal({"1|笔|10|甲商", "1|纸|5|甲商", "2|笔|4|乙商"}, Rows(f, "入库单号", "商品名称", "入库数量", "供应商"))
                    Assert.StartsWith("共 3 种  19 件    总价格为 ￥45.00 元  大写：肆拾伍元整", f.ProductCountLabel.Text)
