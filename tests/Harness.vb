@@ -26,6 +26,7 @@ Friend Module UI
     Private ReadOnly Dialogs As New Queue(Of Action(Of Form))
     Private ReadOnly Handled As New HashSet(Of Form)
     Private Context As SynchronizationContext
+    Private DialogError As ExceptionDispatchInfo
     Private Watch As Windows.Forms.Timer
 
     Public ReadOnly Property Forms As Global.ZalmeLia.My.MyProject.MyForms
@@ -43,12 +44,13 @@ Friend Module UI
         Dim err As ExceptionDispatchInfo = Nothing
         Dim done As New ManualResetEventSlim
         Context.Post(Sub()
-                         Seen.Clear() : Replies.Clear() : Dialogs.Clear()
+                         Seen.Clear() : Replies.Clear() : Dialogs.Clear() : DialogError = Nothing
                          Try
                              body()
                          Catch ex As Exception
                              err = ExceptionDispatchInfo.Capture(ex)
                          End Try
+                         If err Is Nothing Then err = DialogError
                          done.Set()
                      End Sub, Nothing)
         If Not done.Wait(TimeSpan.FromMinutes(2)) Then
@@ -102,7 +104,12 @@ Friend Module UI
             ElseIf Dialogs.Count > 0 Then
                 Dim action = Dialogs.Dequeue()
                 f.BeginInvoke(Sub()
-                                  action(f)
+                                  Try
+                                      action(f)
+                                  Catch ex As Exception
+                                      ' A failed assertion in a dialog's action fails the test once its body ends.
+                                      If DialogError Is Nothing Then DialogError = ExceptionDispatchInfo.Capture(ex)
+                                  End Try
                                   If Not f.IsDisposed AndAlso f.Visible Then f.Close()
                                   Handled.Remove(f)
                               End Sub)
