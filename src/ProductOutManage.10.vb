@@ -73,7 +73,7 @@ Partial Public Class ProductOutManage
                         ' This quantity sum has to come after both weighted averages, which still
                         ' need the separate quantities of the two rows.
                         ProductOutDataGridView.Rows.Item(k).Cells("出库数量").Value = ProductOutDataGridView.Rows.Item(k).Cells("出库数量").Value + ProductOutDataGridView.Rows.Item(i).Cells("出库数量").Value
-                        ProductOutDataGridView.Rows.Remove(ProductOutDataGridView.Rows(i))
+                        ProductOutDataGridView.Rows(i).DataBoundItem.Delete()
                         j = j - 1
                         i = i - 1
                         Exit For
@@ -175,7 +175,7 @@ Partial Public Class ProductOutManage
                         ProductOutDataGridView.Rows.Item(k).Cells("出库价").Value = ((InNumFormat(ProductOutDataGridView.Rows.Item(k).Cells("出库数量").Value) * InNumFormat(ProductOutDataGridView.Rows.Item(k).Cells("出库价").Value)) + (InNumFormat(ProductOutDataGridView.Rows.Item(i).Cells("出库数量").Value) * InNumFormat(ProductOutDataGridView.Rows.Item(i).Cells("出库价").Value))) / (InNumFormat(ProductOutDataGridView.Rows.Item(k).Cells("出库数量").Value) + InNumFormat(ProductOutDataGridView.Rows.Item(i).Cells("出库数量").Value))
 
                         ProductOutDataGridView.Rows.Item(k).Cells("出库数量").Value = ProductOutDataGridView.Rows.Item(k).Cells("出库数量").Value + ProductOutDataGridView.Rows.Item(i).Cells("出库数量").Value
-                        ProductOutDataGridView.Rows.Remove(ProductOutDataGridView.Rows(i))
+                        ProductOutDataGridView.Rows(i).DataBoundItem.Delete()
                         j = j - 1
                         i = i - 1
                         Exit For

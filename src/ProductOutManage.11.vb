@@ -55,7 +55,7 @@ Partial Public Class ProductOutManage
                             Me.ProductOutDataGridView.Rows(N).Cells("入库价").Value = (InNumFormat(Me.ProductOutDataGridView.Rows(N).Cells("出库数量").Value) * InNumFormat(InNumFormat(Me.ProductOutDataGridView.Rows(N).Cells("入库价").Value.ToString())) + InNumFormat(Me.ProductOutDataGridView.Rows(I).Cells("出库数量").Value) * InNumFormat(InNumFormat(Me.ProductOutDataGridView.Rows(I).Cells("入库价").Value.ToString()))) / (InNumFormat(Me.ProductOutDataGridView.Rows(N).Cells("出库数量").Value) + InNumFormat(Me.ProductOutDataGridView.Rows(I).Cells("出库数量").Value))
                             Me.ProductOutDataGridView.Rows(N).Cells("出库价").Value = (InNumFormat(Me.ProductOutDataGridView.Rows(N).Cells("出库数量").Value) * InNumFormat(Me.ProductOutDataGridView.Rows(N).Cells("出库价").Value) + InNumFormat(Me.ProductOutDataGridView.Rows(I).Cells("出库数量").Value) * InNumFormat(Me.ProductOutDataGridView.Rows(I).Cells("出库价").Value)) / (InNumFormat(Me.ProductOutDataGridView.Rows(N).Cells("出库数量").Value) + InNumFormat(Me.ProductOutDataGridView.Rows(I).Cells("出库数量").Value))
                             Me.ProductOutDataGridView.Rows(N).Cells("出库数量").Value = Me.ProductOutDataGridView.Rows(N).Cells("出库数量").Value + Me.ProductOutDataGridView.Rows(I).Cells("出库数量").Value
-                            Me.ProductOutDataGridView.Rows.Remove(Me.ProductOutDataGridView.Rows(I))
+                            Me.ProductOutDataGridView.Rows(I).DataBoundItem.Delete()
                             '索引往前挪一位
                             J = J - 1
                             I = I - 1

@@ -128,7 +128,9 @@ Partial Public Class ProductOutManage
                         ProductOutDataGridView.Rows(k).Cells("入库价").Value = (InNumFormat(ProductOutDataGridView.Rows(k).Cells("出库数量").Value.ToString) * InNumFormat(InNumFormat(ProductOutDataGridView.Rows(k).Cells("入库价").Value.ToString)) + InNumFormat(ProductOutDataGridView.Rows(i).Cells("出库数量").Value.ToString) * InNumFormat(InNumFormat(ProductOutDataGridView.Rows(i).Cells("入库价").Value.ToString))) / (InNumFormat(ProductOutDataGridView.Rows(k).Cells("出库数量").Value.ToString) + InNumFormat(ProductOutDataGridView.Rows(i).Cells("出库数量").Value.ToString))
                         ProductOutDataGridView.Rows(k).Cells("出库价").Value = (InNumFormat(ProductOutDataGridView.Rows(k).Cells("出库数量").Value.ToString) * InNumFormat(ProductOutDataGridView.Rows(k).Cells("出库价").Value) + InNumFormat(ProductOutDataGridView.Rows(i).Cells("出库数量").Value.ToString) * InNumFormat(ProductOutDataGridView.Rows(i).Cells("出库价").Value.ToString)) / (InNumFormat(ProductOutDataGridView.Rows(k).Cells("出库数量").Value.ToString) + InNumFormat(ProductOutDataGridView.Rows(i).Cells("出库数量").Value.ToString))
                         ProductOutDataGridView.Rows(k).Cells("出库数量").Value += ProductOutDataGridView.Rows(i).Cells("出库数量").Value
-                        ProductOutDataGridView.Rows.Remove(ProductOutDataGridView.Rows(i))
+                        ' Deleted from the bound view, as Rows.Remove does on Windows (under Mono it
+                        ' drops the last row shown). The other merges remove their rows the same way.
+                        ProductOutDataGridView.Rows(i).DataBoundItem.Delete()
                         RowCount -= 1
                         i -= 1
                         Exit For
@@ -219,7 +221,7 @@ Partial Public Class ProductOutManage
                         ProductOutDataGridView.Rows(k).Cells("入库价").Value = (InNumFormat(ProductOutDataGridView.Rows(k).Cells("出库数量").Value) * InNumFormat(InNumFormat(ProductOutDataGridView.Rows(k).Cells("入库价").Value.ToString)) + InNumFormat(ProductOutDataGridView.Rows(i).Cells("出库数量").Value) * InNumFormat(InNumFormat(ProductOutDataGridView.Rows(i).Cells("入库价").Value.ToString))) / (InNumFormat(ProductOutDataGridView.Rows(k).Cells("出库数量").Value) + InNumFormat(ProductOutDataGridView.Rows(i).Cells("出库数量").Value))
                         ProductOutDataGridView.Rows(k).Cells("出库价").Value = (InNumFormat(ProductOutDataGridView.Rows(k).Cells("出库数量").Value) * InNumFormat(ProductOutDataGridView.Rows(k).Cells("出库价").Value) + InNumFormat(ProductOutDataGridView.Rows(i).Cells("出库数量").Value) * InNumFormat(ProductOutDataGridView.Rows(i).Cells("出库价").Value)) / (InNumFormat(ProductOutDataGridView.Rows(k).Cells("出库数量").Value) + InNumFormat(ProductOutDataGridView.Rows(i).Cells("出库数量").Value))
                         ProductOutDataGridView.Rows(k).Cells("出库数量").Value += ProductOutDataGridView.Rows(i).Cells("出库数量").Value
-                        ProductOutDataGridView.Rows.Remove(ProductOutDataGridView.Rows(i))
+                        ProductOutDataGridView.Rows(i).DataBoundItem.Delete()
                         RowCount -= 1
                         i -= 1
                         Exit For

@@ -72,7 +72,7 @@ Partial Public Class ProductOutManage
                         Me.ProductOutDataGridView.Rows(j).Cells("出库数量").Value += Me.ProductOutDataGridView.Rows(i).Cells("出库数量").Value
                         ' After the removal the next row moves into index i. Stepping i back lets
                         ' the loop's Next check that row.
-                        Me.ProductOutDataGridView.Rows.Remove(Me.ProductOutDataGridView.Rows(i))
+                        Me.ProductOutDataGridView.Rows(i).DataBoundItem.Delete()
                         CurrentProductCount = CurrentProductCount - 1
                         i = i - 1
                         Exit For
@@ -180,7 +180,7 @@ Partial Public Class ProductOutManage
                         Me.ProductOutDataGridView.Rows(j).Cells("出库数量").Value += Me.ProductOutDataGridView.Rows(i).Cells("出库数量").Value
                         ' Removing the row shifts later rows down. Stepping i back rechecks the
                         ' shifted row, and the count check below stops the loop early.
-                        Me.ProductOutDataGridView.Rows.Remove(Me.ProductOutDataGridView.Rows(i))
+                        Me.ProductOutDataGridView.Rows(i).DataBoundItem.Delete()
                         CurrentProductCount = CurrentProductCount - 1
                         i = i - 1
                         Exit For

@@ -138,7 +138,7 @@ Partial Public Class ProductOutManage
             For i = 0 To ProductOutDataGridView.Rows.Count - 1
                 ' Rows whose purchase price is zero or negative are the ones dropped.
                 If InNumFormat((InNumFormat(ProductOutDataGridView.Rows(i).Cells("入库价").Value.ToString))) <= 0 Then
-                    ProductOutDataGridView.Rows.Remove(ProductOutDataGridView.Rows(i))
+                    ProductOutDataGridView.Rows(i).DataBoundItem.Delete()
                     Count = Count - 1
                     i = i - 1
                     JCount = JCount + 1
@@ -186,7 +186,7 @@ Partial Public Class ProductOutManage
                         ProductOutDataGridView.Rows(J).Cells("出库价").Value = (InNumFormat(ProductOutDataGridView.Rows(J).Cells("出库数量").Value) * InNumFormat(ProductOutDataGridView.Rows(J).Cells("出库价").Value) + InNumFormat(ProductOutDataGridView.Rows(i).Cells("出库数量").Value) * InNumFormat(ProductOutDataGridView.Rows(i).Cells("出库价").Value)) / (InNumFormat(ProductOutDataGridView.Rows(J).Cells("出库数量").Value) + InNumFormat(ProductOutDataGridView.Rows(i).Cells("出库数量").Value))
 
                         ProductOutDataGridView.Rows(J).Cells("出库数量").Value = ProductOutDataGridView.Rows(J).Cells("出库数量").Value + ProductOutDataGridView.Rows(i).Cells("出库数量").Value
-                        ProductOutDataGridView.Rows.Remove(ProductOutDataGridView.Rows(i))
+                        ProductOutDataGridView.Rows(i).DataBoundItem.Delete()
                         Count = Count - 1
                         i = i - 1
                         Exit For

@@ -61,7 +61,7 @@ Partial Public Class ProductOutManage
                         ProductOutDataGridView.Rows(m).Cells("出库价").Value = ((ModFunction.InNumFormat(ProductOutDataGridView.Rows(m).Cells("出库数量").Value) * ModFunction.InNumFormat(ProductOutDataGridView.Rows(m).Cells("出库价").Value)) + (ModFunction.InNumFormat(ProductOutDataGridView.Rows(n).Cells("出库数量").Value) * ModFunction.InNumFormat(ProductOutDataGridView.Rows(n).Cells("出库价").Value))) / (ModFunction.InNumFormat(ProductOutDataGridView.Rows(m).Cells("出库数量").Value) + ModFunction.InNumFormat(ProductOutDataGridView.Rows(n).Cells("出库数量").Value))
                         ProductOutDataGridView.Rows(m).Cells("出库数量").Value = ProductOutDataGridView.Rows(m).Cells("出库数量").Value + ProductOutDataGridView.Rows(n).Cells("出库数量").Value
 
-                        ProductOutDataGridView.Rows.Remove(ProductOutDataGridView.Rows(n))
+                        ProductOutDataGridView.Rows(n).DataBoundItem.Delete()
                         dcount = dcount - 1
                         ' Stepping n back means the row that slid into position n after the
                         ' removal is examined once Next advances n.
@@ -179,7 +179,7 @@ Partial Public Class ProductOutManage
                         ProductOutDataGridView.Rows(m).Cells("出库数量").Value = ProductOutDataGridView.Rows(m).Cells("出库数量").Value + ProductOutDataGridView.Rows(n).Cells("出库数量").Value
 
 
-                        ProductOutDataGridView.Rows.Remove(ProductOutDataGridView.Rows(n))
+                        ProductOutDataGridView.Rows(n).DataBoundItem.Delete()
                         dcount = dcount - 1
                         n = n - 1
                         Exit For

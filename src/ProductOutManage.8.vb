@@ -73,7 +73,7 @@ Partial Public Class ProductOutManage
 
                         ' Removing the row shifts the next one into index BeginJ. Stepping BeginJ
                         ' back makes the outer loop look at that index again.
-                        ProductOutDataGridView.Rows.Remove(ProductOutDataGridView.Rows(BeginJ))
+                        ProductOutDataGridView.Rows(BeginJ).DataBoundItem.Delete()
 
                         rowsRemoveEndIndex = rowsRemoveEndIndex - 1
                         BeginJ = BeginJ - 1
@@ -258,7 +258,7 @@ Partial Public Class ProductOutManage
                         ProductOutDataGridView.Rows(EndJ).Cells("出库价").Value = ((InNumFormat(ProductOutDataGridView.Rows(EndJ).Cells("出库数量").Value) * InNumFormat(ProductOutDataGridView.Rows(EndJ).Cells("出库价").Value)) + (InNumFormat(ProductOutDataGridView.Rows(BeginJ).Cells("出库数量").Value) * InNumFormat(ProductOutDataGridView.Rows(BeginJ).Cells("出库价").Value))) / (InNumFormat(ProductOutDataGridView.Rows(EndJ).Cells("出库数量").Value) + InNumFormat(ProductOutDataGridView.Rows(BeginJ).Cells("出库数量").Value))
                         ProductOutDataGridView.Rows(EndJ).Cells("出库数量").Value = ProductOutDataGridView.Rows(EndJ).Cells("出库数量").Value + ProductOutDataGridView.Rows(BeginJ).Cells("出库数量").Value
 
-                        ProductOutDataGridView.Rows.Remove(ProductOutDataGridView.Rows(BeginJ))
+                        ProductOutDataGridView.Rows(BeginJ).DataBoundItem.Delete()
 
                         rowsRemoveEndIndex = rowsRemoveEndIndex - 1
                         BeginJ = BeginJ - 1

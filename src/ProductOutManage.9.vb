@@ -50,7 +50,7 @@ Partial Public Class ProductOutManage
                         Me.ProductOutDataGridView.Rows(i).Cells("入库价").Value = ((InNumFormat(Me.ProductOutDataGridView.Rows(i).Cells("出库数量").Value) * InNumFormat(InNumFormat(Me.ProductOutDataGridView.Rows(i).Cells("入库价").Value.ToString))) + (InNumFormat(Me.ProductOutDataGridView.Rows(count).Cells("出库数量").Value) * InNumFormat(InNumFormat(Me.ProductOutDataGridView.Rows(count).Cells("入库价").Value.ToString)))) / (InNumFormat(Me.ProductOutDataGridView.Rows(i).Cells("出库数量").Value) + InNumFormat(Me.ProductOutDataGridView.Rows(count).Cells("出库数量").Value))
                         Me.ProductOutDataGridView.Rows(i).Cells("出库价").Value = ((InNumFormat(Me.ProductOutDataGridView.Rows(i).Cells("出库数量").Value) * InNumFormat(Me.ProductOutDataGridView.Rows(i).Cells("出库价").Value)) + (InNumFormat(Me.ProductOutDataGridView.Rows(count).Cells("出库数量").Value) * InNumFormat(Me.ProductOutDataGridView.Rows(count).Cells("出库价").Value))) / (InNumFormat(Me.ProductOutDataGridView.Rows(i).Cells("出库数量").Value) + InNumFormat(Me.ProductOutDataGridView.Rows(count).Cells("出库数量").Value))
                         Me.ProductOutDataGridView.Rows(i).Cells("出库数量").Value = Me.ProductOutDataGridView.Rows(i).Cells("出库数量").Value + Me.ProductOutDataGridView.Rows(count).Cells("出库数量").Value '出库数量
-                        Me.ProductOutDataGridView.Rows.Remove(Me.ProductOutDataGridView.Rows(count))
+                        Me.ProductOutDataGridView.Rows(count).DataBoundItem.Delete()
                         currentRowCount -= 1
                         ' After a removal the next row slides into index count, so stepping back
                         ' makes the loop look at that row too.
@@ -131,7 +131,8 @@ Partial Public Class ProductOutManage
         If Me.ProductOutDataGridView.RowCount <= 0 Then
             Exit Sub
         End If
-        Me.ProductOutDataGridView.Rows.RemoveAt(Me.ProductOutDataGridView.CurrentRow.Index)
+        ' Deleted from the bound view, as RemoveAt does on Windows (under Mono RemoveAt drops the last row shown).
+        Me.ProductOutDataGridView.CurrentRow.DataBoundItem.Delete()
         Call ProductCount()
     End Sub
 
@@ -191,7 +192,7 @@ Partial Public Class ProductOutManage
                         Me.ProductOutDataGridView.Rows(i).Cells("入库价").Value = ((InNumFormat(Me.ProductOutDataGridView.Rows(i).Cells("出库数量").Value) * InNumFormat(InNumFormat(Me.ProductOutDataGridView.Rows(i).Cells("入库价").Value.ToString))) + (InNumFormat(Me.ProductOutDataGridView.Rows(count).Cells("出库数量").Value) * InNumFormat(InNumFormat(Me.ProductOutDataGridView.Rows(count).Cells("入库价").Value.ToString)))) / (InNumFormat(Me.ProductOutDataGridView.Rows(i).Cells("出库数量").Value) + InNumFormat(Me.ProductOutDataGridView.Rows(count).Cells("出库数量").Value))
                         Me.ProductOutDataGridView.Rows(i).Cells("出库价").Value = ((InNumFormat(Me.ProductOutDataGridView.Rows(i).Cells("出库数量").Value) * InNumFormat(Me.ProductOutDataGridView.Rows(i).Cells("出库价").Value)) + (InNumFormat(Me.ProductOutDataGridView.Rows(count).Cells("出库数量").Value) * InNumFormat(Me.ProductOutDataGridView.Rows(count).Cells("出库价").Value))) / (InNumFormat(Me.ProductOutDataGridView.Rows(i).Cells("出库数量").Value) + InNumFormat(Me.ProductOutDataGridView.Rows(count).Cells("出库数量").Value))
                         Me.ProductOutDataGridView.Rows(i).Cells("出库数量").Value = Me.ProductOutDataGridView.Rows(i).Cells("出库数量").Value + Me.ProductOutDataGridView.Rows(count).Cells("出库数量").Value '出库数量
-                        Me.ProductOutDataGridView.Rows.Remove(Me.ProductOutDataGridView.Rows(count))
+                        Me.ProductOutDataGridView.Rows(count).DataBoundItem.Delete()
                         currentRowCount -= 1
                         count = count - 1
                         Exit For

@@ -1,0 +1,304 @@
+Imports System.Reflection
+
+' Goods-out records (商品出库管理): the recorded sales as the main window's menu opens them, and what the
+' form's jobs write.
+Public Class ProductOutManageTests
+    ' Logs in as admin, records 甲 bought in at 2.00 with 1 left after list 1 sold 2 of it at 3.50, opens
+    ' 商品出库管理 from its menu item and sets the dates from yesterday to the day after tomorrow.
+    Private Shared Function Open() As ProductOutManage
+        Dim login = UI.StartProgram()
+        login.ManageRadioButton.Checked = True
+        login.TextBox1.Text = "admin" : login.TextBox2.Text = "123"
+        login.LoginButton.PerformClick()
+        Exec("insert into ProductMain(Barcode,ClassID,MyName,Brand,Model,Standard,MyDescribe,SearchWord,Unit,StoreNum,PriceIn,IsValid) values(?,?,?,?,?,?,?,?,?,?,?,?)",
+             "690001", 1, "甲", "", "", "", "", "", "个", 1, 2, 1)
+        Sale(1, 1, 2, 3.5, 2, Now)
+        UI.Forms.MainManage.ProductOutManageToolStripMenuItem.PerformClick()
+        Dim f = UI.Forms.ProductOutManage
+        f.ByDateTimePicker1.Value = Now.AddDays(-1)
+        f.ByDateTimePicker2.Value = Now.AddDays(2)
+        UI.Seen.Clear()
+        Return f
+    End Function
+
+    ' A sales list (made when it is new) and one line of it, as ProductOut records them.
+    Private Shared Sub Sale(list As Integer, product As Integer, inPrice As Double, outPrice As Double, num As Double, time As Date, Optional store As Integer = 0)
+        If Scalar("select count(*) from ProductOutList where ID=" & list) = "0" Then
+            Exec("insert into ProductOutList(ID,CreatorID,SellerID,RecordTime,MyDescribe) values(?,?,?,?,?)", list, 1, 1, time, "")
+        End If
+        Exec("insert into ProductOut(ProductID,ThenInPrice,OutPrice,OutNum,ProductOutListID,RecordTime,IsValid,MyDescribe,StoreType) values(?,?,?,?,?,?,?,?,?)",
+             product, inPrice, outPrice, num, list, time, 1, "", store)
+    End Sub
+
+    ' SQL with ? placeholders, the values bound in order through the program's own data class.
+    Private Shared Sub Exec(sql As String, ParamArray values() As Object)
+        Dim t = GetType(ClassData).Assembly.GetType("System.Data.OleDb.OleDbParameter")
+        Dim ps = Array.CreateInstance(t, values.Length)
+        For i = 0 To values.Length - 1
+            Dim p = Activator.CreateInstance(t)
+            p.Value = values(i)
+            ps.SetValue(p, i)
+        Next
+        Dim db As Object = New ClassData
+        db.OpenDB()
+        Assert.True(db.ExecuteCommandEx(sql, ps))
+        db.CloseDB()
+    End Sub
+
+    Private Shared Function Scalar(sql As String) As String
+        Dim db As New ClassData
+        db.OpenDB()
+        Dim t = db.GetDateSetNoName(sql).Tables(0)
+        db.CloseDB()
+        Return If(t.Rows.Count = 0, Nothing, t.Rows(0)(0).ToString())
+    End Function
+
+    Private Shared Function Column(f As ProductOutManage, name As String) As String
+        Return String.Join("|", From r In f.ProductOutDataGridView.Rows.Cast(Of DataGridViewRow)() Select v = r.Cells(name).Value.ToString())
+    End Function
+
+    ' Lets the harness's watch tick, so that it sees a dialog closed before the same dialog opens again.
+    Private Shared Sub Pump()
+        Dim t = Now.AddMilliseconds(150)
+        While Now < t
+            Application.DoEvents()
+        End While
+    End Sub
+
+    Private Shared Sub DoubleClickRow(grid As DataGridView, row As Integer)
+        grid.CurrentCell = grid.Rows(row).Cells(0)
+        grid.GetType().GetMethod("OnMouseDoubleClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(grid, {New MouseEventArgs(MouseButtons.Left, 2, 1, 1, 0)})
+    End Sub
+
+    Private Shared Function Pdfs() As String()
+        Dim dir = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.UserProfile), "PDF")
+        Return If(Directory.Exists(dir), Directory.GetFiles(dir, "*.pdf"), {})
+    End Function
+
+    <Fact>
+    Public Sub QueryShowsTheSaleAndProfitIsOutMinusInPriceTimesQuantity()
+        UI.Run(Sub()
+                   Dim f = Open()
+                   f.ShowButton.PerformClick()
+                   Assert.Equal("甲", Column(f, "商品名称"))
+                   Assert.StartsWith("共 1 种  2 件    总价格为 ￥7.00 元", f.ProductCountLabel.Text)
+                   f.CountProfitButton.PerformClick()
+                   Assert.StartsWith("当前总利润为：￥3.00元！" & vbLf & "大写：叁元整" & vbLf & "毛利率为：42.857", UI.Seen.Single())
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub RevokingTheSelectedLinePutsTheStockBackOnce()
+        UI.Run(Sub()
+                   Dim f = Open()
+                   f.ShowButton.PerformClick()
+                   f.SelectRevokeButton.PerformClick()
+                   Assert.Equal({"确定撤销当前出库商品？！该操作将还原当前商品库存数据！", "操作成功!" & vbLf & "共撤销1种 2件 总价格： ￥7.00元" & vbLf & "大写:柒元整"}, UI.Seen)
+                   Assert.Equal("3", Scalar("select StoreNum from ProductMain where ID=1"))
+                   Assert.Equal("0", Scalar("select IsValid from ProductOut where ID=1"))
+                   f.IsValidCheckBox.Checked = True
+                   f.ShowButton.PerformClick()
+                   UI.Seen.Clear()
+                   f.SelectRevokeButton.PerformClick()
+                   Assert.Equal({"商品已无效或已悔单！"}, UI.Seen)
+                   Assert.Equal("3", Scalar("select StoreNum from ProductMain where ID=1"))
+               End Sub)
+    End Sub
+
+    ' A line sold from the second store goes back there; a disassembled product takes back the parts its
+    ' sale had put in (ProductOut records them as a purchase list joined to the sales list).
+    <Fact>
+    Public Sub RevokingAllPutsEachStoreAndTheDisassembledPartsBack()
+        UI.Run(Sub()
+                   Dim f = Open()
+                   Exec("insert into ProductMain(Barcode,ClassID,MyName,Unit,StoreNum,StoreNum1,PriceIn,MakeUpType,MakeUpList) values(?,?,?,?,?,?,?,?,?)", "690002", 1, "乙", "个", 0, 4, 1, 0, "0")
+                   Sale(1, 2, 1, 9, 1, Now, 1)
+                   Exec("insert into ProductMain(Barcode,ClassID,MyName,Unit,StoreNum,PriceIn,MakeUpType,MakeUpList) values(?,?,?,?,?,?,?,?)", "690003", 1, "套", "个", 0, 5, 1, "1")
+                   Exec("insert into ProductInDraft(ProductID,InPrice,InNum,ProductInListID,StoreType) values(?,?,?,?,?)", 1, 2, 2, 1, 0)
+                   Exec("insert into ProductInList(CreatorID,SupplierID,RecordTime,ProductOutListID) values(?,?,?,?)", 1, 1, Now, 2)
+                   Exec("insert into ProductIn(ProductID,InPrice,InNum,ProductInListID,RecordTime,IsValid,MakeUpLevel,MakeUpLevelDepth,StoreType) values(?,?,?,?,?,?,?,?,?)", 1, 2, 2, 1, Now, 9, 1, 1, 0)
+                   Sale(2, 3, 5, 8, 1, Now)
+                   Exec("update ProductOutList set ProductInListID=1 where ID=2")
+                   Exec("update ProductOut set MakeUpLevel=1 where ProductID=3")
+                   Exec("update ProductMain set StoreNum=3 where ID=1")
+                   f.StoreTypeComboBox.SelectedIndex = 2
+                   f.ShowButton.PerformClick()
+                   f.RevokeButton.PerformClick()
+                   Assert.Equal("操作成功!" & vbLf & "共撤销3种 4件 总价格： ￥24.00元" & vbLf & "大写:贰拾肆元整", UI.Seen.Last())
+                   Assert.Equal("3|5|1", Scalar("select StoreNum from ProductMain where ID=1") & "|" & Scalar("select StoreNum1 from ProductMain where ID=2") & "|" & Scalar("select StoreNum from ProductMain where ID=3"))
+                   Assert.Equal("0.0|8", Scalar("select InNum || '|' || IsValid from ProductIn"))
+                   Assert.Equal("0", Scalar("select count(*) from ProductOut where IsValid<>0"))
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub EditingALineThroughTheDialogMovesTheStockByTheDifference()
+        UI.Run(Sub()
+                   Dim f = Open()
+                   f.ShowButton.PerformClick()
+                   UI.OnDialog(Sub(d)
+                                   Dim m = DirectCast(d, ProductOutMsgbox)
+                                   Assert.Equal("3.5|2", m.PriceOutTextBox.Text & "|" & m.OutNumTextBox.Text)
+                                   m.OutNumTextBox.Text = "0"
+                                   m.SubmitButton.PerformClick()
+                                   m.PriceOutTextBox.Text = "5" : m.OutNumTextBox.Text = "1" : m.DescribeTextBox.Text = "改价"
+                                   m.SubmitButton.PerformClick()
+                               End Sub)
+                   f.EditButton.PerformClick()
+                   Assert.Equal({"确定编辑？此举将影响库存数量！", "数量不正确!"}, UI.Seen)
+                   Assert.Equal("2", Scalar("select StoreNum from ProductMain where ID=1"))
+                   Assert.StartsWith("2|5.0|1.0|改价(admin,", Scalar("select IsValid || '|' || OutPrice || '|' || OutNum || '|' || MyDescribe from ProductOut"))
+                   Assert.Equal("5", Column(f, "小计"))
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub NoteOfTheSelectedListAndOfEveryListedList()
+        UI.Run(Sub()
+                   Dim f = Open()
+                   Sale(2, 1, 2, 4, 1, Now)
+                   f.ShowButton.PerformClick()
+                   UI.OnDialog(Sub(d)
+                                   d.Controls("DescribeTextBox").Text = "现金"
+                                   DirectCast(d.Controls("SubmitButton"), Button).PerformClick()
+                               End Sub)
+                   f.EditListAccessDescribeButton.PerformClick()
+                   Assert.Equal("现金|", Scalar("select group_concat(MyDescribe, '|') from ProductOutList"))
+                   Assert.Equal("现金|", Column(f, "库单备注"))
+                   Pump()
+                   UI.OnDialog(Sub(d)
+                                   d.Controls("DescribeTextBox").Text = "月结"
+                                   DirectCast(d.Controls("SubmitButton"), Button).PerformClick()
+                               End Sub)
+                   f.EditAllListAccessDescribeButton.PerformClick()
+                   Assert.Equal({"确定批量编辑当前库单备注？？！", "成功更新数据库里的  2 张出库单！可刷新显示新状态。"}, UI.Seen)
+                   Assert.Equal("月结|月结", Scalar("select group_concat(MyDescribe, '|') from ProductOutList"))
+               End Sub)
+    End Sub
+
+    ' Rows of one group that are not next to each other merge into the group's first row.
+    <Fact>
+    Public Sub StatisticsByProductAndByListMergeTheirRowsAndTotalRight()
+        UI.Run(Sub()
+                   Dim f = Open()
+                   Exec("insert into ProductMain(Barcode,ClassID,MyName,Unit,PriceIn) values(?,?,?,?,?)", "690002", 1, "乙", "个", 1)
+                   Sale(2, 1, 2, 4, 1, Now)
+                   Sale(1, 2, 1, 9, 1, Now)
+                   f.ShowButton.PerformClick()
+                   f.ByProductCountButton.PerformClick()
+                   Assert.Equal({"统计完成！"}, UI.Seen)
+                   Assert.Equal("甲|乙", Column(f, "商品名称"))
+                   Assert.Equal("3|1", Column(f, "出库数量"))
+                   Assert.Equal("11|9", Column(f, "小计"))
+                   Assert.Equal("5|8", String.Join("|", Column(f, "商品描述").Split("|"c).Select(Function(p) Math.Round(CDbl(p), 6))))
+                   Assert.StartsWith("共 2 种  4 件    总价格为 ￥20.00 元", f.ProductCountLabel.Text)
+                   f.ShowButton.PerformClick()
+                   f.ByListCountButton.PerformClick()
+                   Assert.Equal("1|2", Column(f, "出库单号"))
+                   Assert.Equal("3|1", Column(f, "出库数量"))
+                   Assert.Equal("16|4", Column(f, "小计"))
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub MinimumStockIsSetFromTheProductStatisticsOnly()
+        UI.Run(Sub()
+                   Dim f = Open()
+                   f.ShowButton.PerformClick()
+                   f.ReFreshProductMinStoreNumButton.PerformClick()
+                   Assert.Equal({"请先统计商品！"}, UI.Seen)
+                   f.ByProductCountButton.PerformClick()
+                   f.ReferDaysTextBox.Text = "9"
+                   f.ReFreshProductMinStoreNumButton.PerformClick()
+                   Assert.Equal("成功更新商品表里的  1 条记录！", UI.Seen.Last())
+                   Assert.Equal("6", Scalar("select MinStoreNum from ProductMain where ID=1"))
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub AbnormalInPriceRowsAndTheCurrentRowLeaveOnlyTheView()
+        UI.Run(Sub()
+                   Dim f = Open()
+                   Sale(2, 1, 0, 4, 1, Now)
+                   Sale(3, 1, 2, 5, 1, Now)
+                   f.ShowButton.PerformClick()
+                   f.DelAbnormalInPriceRecordButton.PerformClick()
+                   Assert.Equal({"成功排除  1 条记录！"}, UI.Seen)
+                   Assert.Equal("1|3", Column(f, "商品出库ID"))
+                   f.ProductOutDataGridView.CurrentCell = f.ProductOutDataGridView.Rows(0).Cells(0)
+                   f.DeleteRowButton.PerformClick()
+                   Assert.Equal("3", Column(f, "商品出库ID"))
+                   Assert.StartsWith("共 1 种  1 件    总价格为 ￥5.00 元", f.ProductCountLabel.Text)
+                   Assert.Equal("3", Scalar("select count(*) from ProductOut where IsValid=1"))
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub InPriceOperatorAndSellerOfTheListedSalesAreChangedInBatch()
+        UI.Run(Sub()
+                   Dim f = Open()
+                   Exec("update ProductMain set PriceIn=2.5")
+                   Exec("insert into UserMain(ClassID,UserName,UserPassWord,UserLevel,ContactName) values(?,?,?,?,?)", 1, "张三", "1", 2, "张")
+                   f.ShowButton.PerformClick()
+                   f.RefreshInPriceButton.PerformClick()
+                   Assert.Equal("成功更新出库表里的  1 条记录！", UI.Seen.Last())
+                   Assert.Equal("2.5", Scalar("select ThenInPrice from ProductOut"))
+                   f.ByCreatorCheckBox.Checked = True
+                   f.CreatorComboBox.SelectedIndex = f.CreatorComboBox.FindStringExact("默认用户类别:张三-张")
+                   f.ByCreatorCheckBox.Checked = False
+                   f.ShowButton.PerformClick()
+                   f.RefreshCreatorButton.PerformClick()
+                   f.ShowButton.PerformClick()
+                   f.RefreshSellerButton.PerformClick()
+                   Assert.Equal("成功更新数据库里的  1 张出库单！可刷新显示新状态。", UI.Seen.Last())
+                   Assert.Equal("2|0", Scalar("select CreatorID || '|' || SellerID from ProductOutList"))
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub ExcelTakesTheListedSalesAndPrintMakesAPdf()
+        UI.Run(Sub()
+                   Dim f = Open()
+                   f.ShowButton.PerformClick()
+                   Dim csv = Path.Combine(Application.StartupPath, Modcon.CompanyName & "出库单" & Now.ToString("yyyyMMdd") & ".csv")
+                   File.Delete(csv)
+                   f.ExcelButton.PerformClick()
+                   Dim lines = File.ReadAllLines(csv)
+                   Assert.Contains(lines, Function(l) l.StartsWith("1,1,690001,甲,"))
+                   Assert.Contains(lines, Function(l) l.StartsWith("""共 1 种  2 件"))
+                   Dim before = Pdfs()
+                   UI.OnDialog(Sub(p) p.AcceptButton.PerformClick())
+                   f.PrintButton.PerformClick()
+                   Assert.Equal({"是否打印出库单？"}, UI.Seen)
+                   For i = 1 To 100
+                       If Pdfs().Except(before).Any() Then Exit For
+                       Threading.Thread.Sleep(200)
+                   Next
+                   Assert.NotEmpty(Pdfs().Except(before))
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub PickersFillTheProductAndSellerFilters()
+        UI.Run(Sub()
+                   Dim f = Open()
+                   UI.OnDialog(Sub(d)
+                                   DirectCast(d, ProductManage).ShowAllButton.PerformClick()
+                                   DoubleClickRow(DirectCast(d, ProductManage).ProductDataGridView, 0)
+                               End Sub)
+                   f.ProductManageShowButton.PerformClick()
+                   Assert.Equal("1", f.ByProductIDTextBox.Text)
+                   Pump()
+                   UI.OnDialog(Sub(d)
+                                   DirectCast(d, SellerManage).ShowAllButton.PerformClick()
+                                   DoubleClickRow(DirectCast(d, SellerManage).SellerDataGridView, 0)
+                               End Sub)
+                   f.SellerManageShowButton.PerformClick()
+                   Assert.Equal("默认代理商类别:无名代理商-NoName", f.SellerComboBox.Text)
+                   f.BySellerCheckBox.Checked = True : f.ByProductIDCheckBox.Checked = True
+                   f.ShowButton.PerformClick()
+                   Assert.Equal("1", Column(f, "商品出库ID"))
+                   Assert.Empty(UI.Seen)
+               End Sub)
+    End Sub
+End Class
