@@ -3,12 +3,18 @@ Imports System.Reflection
 ' Goods-out records (商品出库管理): the recorded sales as the main window's menu opens them, and what the
 ' form's jobs write.
 Public Class ProductOutManageTests
-    ' Logs in as admin, records 甲 bought in at 2.00 with 1 left after list 1 sold 2 of it at 3.50, opens
-    ' 商品出库管理 from its menu item and sets the dates from yesterday to the day after tomorrow.
-    Private Shared Function Open() As ProductOutManage
+    ' Logs in as admin (or as a new user of this level), records 甲 bought in at 2.00 with 1 left after
+    ' list 1 sold 2 of it at 3.50, opens 商品出库管理 from its menu item and sets the dates from yesterday
+    ' to the day after tomorrow.
+    Private Shared Function Open(Optional level As Integer = -1) As ProductOutManage
         Dim login = UI.StartProgram()
-        login.ManageRadioButton.Checked = True
-        login.TextBox1.Text = "admin" : login.TextBox2.Text = "123"
+        If level < 0 Then
+            login.ManageRadioButton.Checked = True
+            login.TextBox1.Text = "admin" : login.TextBox2.Text = "123"
+        Else
+            Exec("insert into UserMain(ClassID,UserName,UserPassWord,UserLevel,ContactName) values(?,?,?,?,?)", 1, "李四", "1", level, "李")
+            login.TextBox1.Text = "李四" : login.TextBox2.Text = "1"
+        End If
         login.LoginButton.PerformClick()
         Exec("insert into ProductMain(Barcode,ClassID,MyName,Brand,Model,Standard,MyDescribe,SearchWord,Unit,StoreNum,PriceIn,IsValid) values(?,?,?,?,?,?,?,?,?,?,?,?)",
              "690001", 1, "甲", "", "", "", "", "", "个", 1, 2, 1)
@@ -299,6 +305,20 @@ Public Class ProductOutManageTests
                    f.ShowButton.PerformClick()
                    Assert.Equal("1", Column(f, "商品出库ID"))
                    Assert.Empty(UI.Seen)
+               End Sub)
+    End Sub
+
+    ' Without the right to pick an operator, the query keeps to the user's own lists.
+    <Fact>
+    Public Sub AnOperatorOfLevelThreeSeesOwnListsOnlyAndMayNotChangeThem()
+        UI.Run(Sub()
+                   Dim f = Open(3)
+                   Sale(2, 1, 2, 4, 1, Now)
+                   Exec("update ProductOutList set CreatorID=2 where ID=2")
+                   Assert.False(f.RevokeButton.Enabled Or f.SelectRevokeButton.Enabled Or f.EditButton.Enabled Or f.EditAllListAccessDescribeButton.Enabled Or f.CountProfitButton.Enabled Or f.ByCreatorCheckBox.Enabled)
+                   Assert.True(f.EditListAccessDescribeButton.Enabled)
+                   f.ShowButton.PerformClick()
+                   Assert.Equal("2", Column(f, "出库单号"))
                End Sub)
     End Sub
 End Class
