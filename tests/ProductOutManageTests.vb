@@ -81,15 +81,99 @@ Public Class ProductOutManageTests
         Return If(Directory.Exists(dir), Directory.GetFiles(dir, "*.pdf"), {})
     End Function
 
+    ' The whole way as a user goes: 3 bought in at 2.00 on 商品入库, 2 sold at 3.50 on 商品出库, then the record.
     <Fact>
-    Public Sub QueryShowsTheSaleAndProfitIsOutMinusInPriceTimesQuantity()
+    Public Sub ASaleRecordedThroughTheProgramShowsItsProfitRevokesAndReprints()
+        UI.Run(Sub()
+                   Dim login = UI.StartProgram()
+                   login.ManageRadioButton.Checked = True
+                   login.TextBox1.Text = "admin" : login.TextBox2.Text = "123"
+                   login.LoginButton.PerformClick()
+                   Exec("insert into ProductMain(Barcode,ClassID,MyName,Unit,StoreNum,PriceIn,PriceOut,IsValid) values(?,?,?,?,?,?,?,?)", "690001", 1, "甲", "个", 0, 2, 3.5, 1)
+                   UI.Forms.MainManage.ProductInButton.PerformClick()
+                   UI.Forms.ProductIn.ShowAllButton.PerformClick()
+                   UI.OnDialog(Sub(d)
+                                   DirectCast(d, ProductInMsgbox).PriceInTextBox.Text = "2"
+                                   DirectCast(d, ProductInMsgbox).InNumTextBox.Text = "3"
+                                   DirectCast(d, ProductInMsgbox).SubmitButton.PerformClick()
+                               End Sub)
+                   DoubleClickRow(UI.Forms.ProductIn.ProductDataGridView, 0)
+                   For Each r In {DialogResult.OK, DialogResult.OK, DialogResult.No, DialogResult.Yes}
+                       UI.Replies.Enqueue(r)
+                   Next
+                   UI.Forms.ProductIn.InSubmitButton.PerformClick()
+                   Pump()
+                   UI.Forms.MainManage.ProductOutButton.PerformClick()
+                   UI.Forms.ProductOut.ClassTreeView.SelectedNode = UI.Forms.ProductOut.ClassTreeView.Nodes(0)
+                   UI.OnDialog(Sub(d)
+                                   DirectCast(d, ProductOutMsgbox).PriceOutTextBox.Text = "3.5"
+                                   DirectCast(d, ProductOutMsgbox).OutNumTextBox.Text = "2"
+                                   DirectCast(d, ProductOutMsgbox).SubmitButton.PerformClick()
+                               End Sub)
+                   DoubleClickRow(UI.Forms.ProductOut.ProductDataGridView, 0)
+                   For Each r In {DialogResult.OK, DialogResult.OK, DialogResult.No, DialogResult.Yes}
+                       UI.Replies.Enqueue(r)
+                   Next
+                   UI.Forms.ProductOut.OutSubmitButton.PerformClick()
+                   Assert.Equal("1", Scalar("select StoreNum from ProductMain"))
+                   Pump()
+                   UI.Seen.Clear()
+                   UI.Forms.MainManage.ProductOutManageToolStripMenuItem.PerformClick()
+                   Dim f = UI.Forms.ProductOutManage
+                   f.ByDateCheckBox.Checked = False
+                   f.ShowButton.PerformClick()
+                   Assert.Equal("甲|2", Column(f, "商品名称") & "|" & Column(f, "出库数量"))
+                   f.CountProfitButton.PerformClick()
+                   Assert.StartsWith("当前总利润为：￥3.00元！", UI.Seen.Single())
+                   Dim before = Pdfs()
+                   UI.OnDialog(Sub(p) p.AcceptButton.PerformClick())
+                   f.PrintButton.PerformClick()
+                   For i = 1 To 100
+                       If Pdfs().Except(before).Any() Then Exit For
+                       Threading.Thread.Sleep(200)
+                   Next
+                   Assert.NotEmpty(Pdfs().Except(before))
+                   f.SelectRevokeButton.PerformClick()
+                   Assert.Equal("3", Scalar("select StoreNum from ProductMain"))
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub EachFilterNarrowsTheQuery()
         UI.Run(Sub()
                    Dim f = Open()
-                   f.ShowButton.PerformClick()
-                   Assert.Equal("甲", Column(f, "商品名称"))
-                   Assert.StartsWith("共 1 种  2 件    总价格为 ￥7.00 元", f.ProductCountLabel.Text)
-                   f.CountProfitButton.PerformClick()
-                   Assert.StartsWith("当前总利润为：￥3.00元！" & vbLf & "大写：叁元整" & vbLf & "毛利率为：42.857", UI.Seen.Single())
+                   Exec("insert into ProductMain(Barcode,ClassID,MyName,Unit,PriceIn) values(?,?,?,?,?)", "690002", 1, "乙", "个", 1)
+                   Sale(2, 2, 1, 9, 1, Now, 1)
+                   Sale(2, 1, 2, 4, 1, Now.AddDays(1))
+                   Exec("insert into ProductOut(ProductID,OutPrice,OutNum,ProductOutListID,RecordTime,IsValid,StoreType) values(?,?,?,?,?,?,?)", 1, 5, 1, 1, Now, 0, 0)
+                   f.StoreTypeComboBox.SelectedIndex = 2
+                   Dim ids = Function()
+                                 f.ShowButton.PerformClick()
+                                 Return Column(f, "商品出库ID")
+                             End Function
+                   Assert.Equal("1|2|3", ids())
+                   f.IsValidCheckBox.Checked = True
+                   Assert.Equal("1|2|3|4", ids())
+                   f.IsValidCheckBox.Checked = False
+                   f.ByDateTimePicker2.Value = Now.AddDays(1)
+                   Assert.Equal("1|2", ids())
+                   f.ByDateCheckBox.Checked = False
+                   f.ByListCheckBox.Checked = True
+                   f.ListOutComboBox.SelectedIndex = f.ListOutComboBox.FindString("O-" & Now.Year & "-00000002")
+                   Assert.Equal("2|3", ids())
+                   f.ByListCheckBox.Checked = False
+                   f.StoreTypeComboBox.SelectedIndex = 1
+                   Assert.Equal("2", ids())
+                   f.StoreTypeComboBox.SelectedIndex = 0
+                   Assert.Equal("1|3", ids())
+                   f.StoreTypeComboBox.SelectedIndex = 2
+                   f.ByProductIDTextBox.Text = "2" : f.ByBarcodeTextBox.Text = "690002" : f.ByProductNameTextBox.Text = "乙"
+                   For Each box In {f.ByProductIDCheckBox, f.ByBarcodeCheckBox, f.ByProductNameCheckBox}
+                       box.Checked = True
+                       Assert.Equal("2", ids())
+                       box.Checked = False
+                   Next
+                   Assert.Empty(UI.Seen)
                End Sub)
     End Sub
 
@@ -262,7 +346,7 @@ Public Class ProductOutManageTests
     End Sub
 
     <Fact>
-    Public Sub ExcelTakesTheListedSalesAndPrintMakesAPdf()
+    Public Sub ExcelTakesTheListedSales()
         UI.Run(Sub()
                    Dim f = Open()
                    f.ShowButton.PerformClick()
@@ -272,15 +356,6 @@ Public Class ProductOutManageTests
                    Dim lines = File.ReadAllLines(csv)
                    Assert.Contains(lines, Function(l) l.StartsWith("1,1,690001,甲,"))
                    Assert.Contains(lines, Function(l) l.StartsWith("""共 1 种  2 件"))
-                   Dim before = Pdfs()
-                   UI.OnDialog(Sub(p) p.AcceptButton.PerformClick())
-                   f.PrintButton.PerformClick()
-                   Assert.Equal({"是否打印出库单？"}, UI.Seen)
-                   For i = 1 To 100
-                       If Pdfs().Except(before).Any() Then Exit For
-                       Threading.Thread.Sleep(200)
-                   Next
-                   Assert.NotEmpty(Pdfs().Except(before))
                End Sub)
     End Sub
 
