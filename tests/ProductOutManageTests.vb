@@ -63,14 +63,6 @@ Public Class ProductOutManageTests
         Return String.Join("|", From r In f.ProductOutDataGridView.Rows.Cast(Of DataGridViewRow)() Select v = r.Cells(name).Value.ToString())
     End Function
 
-    ' Lets the harness's watch tick, so that it sees a dialog closed before the same dialog opens again.
-    Private Shared Sub Pump()
-        Dim t = Now.AddMilliseconds(150)
-        While Now < t
-            Application.DoEvents()
-        End While
-    End Sub
-
     Private Shared Sub DoubleClickRow(grid As DataGridView, row As Integer)
         grid.CurrentCell = grid.Rows(row).Cells(0)
         grid.GetType().GetMethod("OnMouseDoubleClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(grid, {New MouseEventArgs(MouseButtons.Left, 2, 1, 1, 0)})
@@ -102,7 +94,6 @@ Public Class ProductOutManageTests
                        UI.Replies.Enqueue(r)
                    Next
                    UI.Forms.ProductIn.InSubmitButton.PerformClick()
-                   Pump()
                    UI.Forms.MainManage.ProductOutButton.PerformClick()
                    UI.Forms.ProductOut.ClassTreeView.SelectedNode = UI.Forms.ProductOut.ClassTreeView.Nodes(0)
                    UI.OnDialog(Sub(d)
@@ -116,7 +107,6 @@ Public Class ProductOutManageTests
                    Next
                    UI.Forms.ProductOut.OutSubmitButton.PerformClick()
                    Assert.Equal("1", Scalar("select StoreNum from ProductMain"))
-                   Pump()
                    UI.Seen.Clear()
                    UI.Forms.MainManage.ProductOutManageToolStripMenuItem.PerformClick()
                    Dim f = UI.Forms.ProductOutManage
@@ -255,7 +245,6 @@ Public Class ProductOutManageTests
                    f.EditListAccessDescribeButton.PerformClick()
                    Assert.Equal("现金|", Scalar("select group_concat(MyDescribe, '|') from ProductOutList"))
                    Assert.Equal("现金|", Column(f, "库单备注"))
-                   Pump()
                    UI.OnDialog(Sub(d)
                                    d.Controls("DescribeTextBox").Text = "月结"
                                    DirectCast(d.Controls("SubmitButton"), Button).PerformClick()
@@ -369,7 +358,6 @@ Public Class ProductOutManageTests
                                End Sub)
                    f.ProductManageShowButton.PerformClick()
                    Assert.Equal("1", f.ByProductIDTextBox.Text)
-                   Pump()
                    UI.OnDialog(Sub(d)
                                    DirectCast(d, SellerManage).ShowAllButton.PerformClick()
                                    DoubleClickRow(DirectCast(d, SellerManage).SellerDataGridView, 0)
