@@ -30,7 +30,7 @@ Public Class RegisterInfo
             RegisterButton.Enabled = False
             Me.Close()
         End If
-        Me.Text = "注册信息-" & CompanyName & "-" & SoftInfo
+        Me.Text = "注册信息-" & Modcon.CompanyName & "-" & SoftInfo
 
     End Sub
 
@@ -89,7 +89,7 @@ Public Class RegisterInfo
 
             ' Query values are URL-encoded as GB2312 bytes. Any failure starting the browser is
             ' ignored.
-            System.Diagnostics.Process.Start("http://www.zalmelia.example/?source=" & HttpUtility.UrlEncode(CompanyName, System.Text.Encoding.GetEncoding("GB2312")) & "&SoftVersion=" & HttpUtility.UrlEncode(SoftInfoVersion, System.Text.Encoding.GetEncoding("GB2312")))
+            System.Diagnostics.Process.Start("http://www.zalmelia.example/?source=" & HttpUtility.UrlEncode(Modcon.CompanyName, System.Text.Encoding.GetEncoding("GB2312")) & "&SoftVersion=" & HttpUtility.UrlEncode(SoftInfoVersion, System.Text.Encoding.GetEncoding("GB2312")))
         Catch ex As Exception
 
         End Try

@@ -275,10 +275,11 @@ Public Class AdminTests
                    UI.StartProgram()
                    Dim m = LogIn()
                    Modcon.TryRegisterNum = 5
-                   Dim shown As String = Nothing
+                   Dim shown As String = Nothing, title As String = Nothing
                    OpenOther(m.RegisterInfoButton, Sub(f)
                                                        Dim r = DirectCast(f, RegisterInfo)
                                                        shown = r.MachineCodeTextBox.Text
+                                                       title = r.Text
                                                        For i = 1 To 5
                                                            r.RegisterCodeTextBox.Text = "0000-0000-0000-0000"
                                                            r.RegisterButton.PerformClick()
@@ -286,6 +287,7 @@ Public Class AdminTests
                                                    End Sub)
                    Assert.Equal(Modcon.MachineCode, shown)
                    Assert.NotEmpty(shown)
+                   Assert.Equal("注册信息-示例公司-" & Modcon.SoftInfo, title)
                    Assert.Equal(5, UI.Seen.Count)
                    Assert.Equal("注册失败！请输入正确的注册码或联系软件客服！" & Chr(10) & "你还可以再尝试：0 次。", UI.Seen(4))
                    Assert.False(Modcon.IsRegister)
