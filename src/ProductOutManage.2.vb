@@ -75,9 +75,9 @@ Partial Public Class ProductOutManage
         SqlStr = SqlStr + " And (" + Where + ")  And A.OutNum>0 "
         If ByDateCheckBox.Checked = True Then
             If SoftVersion = True Then
-                SqlStr = SqlStr + " And A.RecordTime Between '" + ByDateTimePicker1.Value.ToString("yyyy-MM-dd '00:00:00'") + "' and '" + ByDateTimePicker2.Value.ToString("yyyy-MM-dd '00:00:00'") + "'"
+                SqlStr = SqlStr + " And A.RecordTime Between '" + ByDateTimePicker1.Value.ToString("yyyy-MM-dd '00:00:00'") + "' and '" + ByDateTimePicker2.Value.ToString("yyyy-MM-dd '23:59:59'") + "'"
             Else
-                SqlStr = SqlStr + " And A.RecordTime Between #" + ByDateTimePicker1.Value.ToString("yyyy-MM-dd '00:00:00'") + "# and #" + ByDateTimePicker2.Value.ToString("yyyy-MM-dd '00:00:00'") + "#"
+                SqlStr = SqlStr + " And A.RecordTime Between #" + ByDateTimePicker1.Value.ToString("yyyy-MM-dd '00:00:00'") + "# and #" + ByDateTimePicker2.Value.ToString("yyyy-MM-dd '23:59:59'") + "#"
             End If
         End If
         If ByListCheckBox.Checked = True Then

@@ -145,7 +145,7 @@ Public Class ProductOutManageTests
                    f.IsValidCheckBox.Checked = True
                    Assert.Equal("1|2|3|4", ids())
                    f.IsValidCheckBox.Checked = False
-                   f.ByDateTimePicker2.Value = Now.AddDays(1)
+                   f.ByDateTimePicker2.Value = Now
                    Assert.Equal("1|2", ids())
                    f.ByDateCheckBox.Checked = False
                    f.ByListCheckBox.Checked = True
