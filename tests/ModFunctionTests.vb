@@ -1,7 +1,5 @@
-' The program's own helpers that the jobs rest on (ModFunction, Simple3Des), and the two dialogs as the program
-' opens them: 软件注册 (RegisterInfo) from Login's label, 库单备注 (ListAccessDescribe) from the record forms.
-' Registration: only wrong codes are tried; none is made.
-Imports System.Reflection
+' The program's own helpers that the jobs rest on (ModFunction, Simple3Des), and 库单备注 (ListAccessDescribe) as
+' the record forms open it. Wrong register codes are tried in AdminTests (RegisterInfo).
 
 Public Class ModFunctionTests
 
@@ -57,33 +55,6 @@ Public Class ModFunctionTests
         For Each bad In {"", "not base64!", Convert.ToBase64String({1, 2, 3, 4, 5}), cipher.Substring(4)}
             Assert.Equal("", des.DecryptData(bad))
         Next
-    End Sub
-
-    <Fact>
-    Public Sub WrongRegisterCodesAreRefusedWithTheTriesCountedDown()
-        UI.Run(Sub()
-                   Dim login = UI.StartProgram()
-                   Dim config = File.ReadAllText(Path.Combine(Application.StartupPath, "config.xml"))
-                   Modcon.TryRegisterNum = 2
-                   Dim shown = ""
-                   UI.OnDialog(Sub(f)
-                                   Dim r = DirectCast(f, RegisterInfo)
-                                   shown = r.MachineCodeTextBox.Text
-                                   For Each wrong In {"", "0000-0000-0000-0000"}
-                                       r.RegisterCodeTextBox.Text = wrong
-                                       r.RegisterButton.PerformClick()
-                                   Next
-                                   shown &= r.Visible
-                               End Sub)
-                   GetType(Control).GetMethod("OnClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(login.RegisterLabel, {EventArgs.Empty})
-                   Assert.Equal(0, Modcon.TryRegisterNum)
-                   Modcon.TryRegisterNum = 5
-                   Dim refused = "注册失败！请输入正确的注册码或联系软件客服！" & vbLf & "你还可以再尝试："
-                   Assert.Equal({refused & "1 次。", refused & "0 次。"}, UI.Seen)
-                   Assert.Equal(Modcon.MachineCode & "False", shown)
-                   Assert.False(Modcon.IsRegister)
-                   Assert.Equal(config, File.ReadAllText(Path.Combine(Application.StartupPath, "config.xml")))
-               End Sub)
     End Sub
 
     <Fact>
