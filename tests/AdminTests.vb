@@ -127,6 +127,8 @@ Public Class AdminTests
                                                  c.PriceTypeArrayTextBox.Text &= "|新价"
                                                  c.StoreTypeArrayTextBox.Text &= "|二库"
                                                  c.PrintTypeSmallCheckBox.Checked = True
+                                                 c.BarcodeAutoCreateCheckBox.Checked = False
+                                                 c.UnitTextBox.Text = "个|盒"
                                                  c.EditButton.PerformClick()
                                              End Sub)
                    Assert.Equal({"操作成功!"}, UI.Seen)
@@ -136,6 +138,8 @@ Public Class AdminTests
                    db.CloseDB()
                    Assert.True(cols.Contains("Price5") And cols.Contains("StoreNum2"))
                    Assert.Equal("2", Scalar("select ItemValue from CommonSetting where ItemKey='PrintType'"))
+                   Assert.Equal("0", Scalar("select ItemValue from CommonSetting where ItemKey='BarcodeAutoCreate'"))
+                   Assert.Equal("个|盒", Scalar("select ItemValue from CommonSetting where ItemKey='Unit'"))
                    Restart()
                    Assert.Equal("主面板-测试商店-" & Modcon.SoftInfo, LogIn().Text)
                End Sub)
