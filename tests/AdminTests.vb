@@ -56,7 +56,7 @@ Public Class AdminTests
         GetType(Control).GetMethod(handler, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(c, {args})
     End Sub
 
-    ' Alt+L as the form's KeyUp sees it.
+    ' Alt+L as the form's KeyUp sees it (raised here: under Mono the main window's menu strip takes Alt+letter).
     Private Shared Sub AltL(f As Form)
         Raise(f, "OnKeyUp", New KeyEventArgs(Keys.Alt Or Keys.L))
     End Sub
