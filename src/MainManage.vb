@@ -444,6 +444,13 @@ Public Class MainManage
 
     End Sub
 
+    Private Sub MainManage_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles MyBase.KeyDown
+        ' Mono's menu strip takes the release of an Alt+letter key, so there Alt+L locks on the press.
+        If Type.GetType("Mono.Runtime") IsNot Nothing AndAlso e.Alt And e.KeyCode = Keys.L Then
+            LockScreen.ShowDialog()
+        End If
+    End Sub
+
     Private Sub MainManage_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles MyBase.KeyUp
         ' KeyPreview is True in the designer, so these keys reach the form even when a child
         ' control has focus.

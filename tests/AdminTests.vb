@@ -56,9 +56,9 @@ Public Class AdminTests
         GetType(Control).GetMethod(handler, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(c, {args})
     End Sub
 
-    ' Alt+L as the form's KeyUp sees it (raised here: under Mono the main window's menu strip takes Alt+letter).
+    ' Alt+L as Mono hands it on: the main window sees the press (its menu strip takes the release), the lock screen the release.
     Private Shared Sub AltL(f As Form)
-        Raise(f, "OnKeyUp", New KeyEventArgs(Keys.Alt Or Keys.L))
+        Raise(f, If(TypeOf f Is MainManage, "OnKeyDown", "OnKeyUp"), New KeyEventArgs(Keys.Alt Or Keys.L))
     End Sub
 
     ' Lets the harness's watch tick, so that it sees a dialog closed before the same dialog opens again.
