@@ -29,33 +29,6 @@ Public Class AdminTests
         b.PerformClick()
     End Sub
 
-    ' SQL with ? placeholders, the values bound in order through the program's own data class.
-    Private Shared Sub Exec(sql As String, ParamArray values() As Object)
-        Dim t = GetType(ClassData).Assembly.GetType("System.Data.OleDb.OleDbParameter")
-        Dim ps = Array.CreateInstance(t, values.Length)
-        For i = 0 To values.Length - 1
-            Dim p = Activator.CreateInstance(t)
-            p.Value = values(i)
-            ps.SetValue(p, i)
-        Next
-        Dim db As Object = New ClassData
-        db.OpenDB()
-        Assert.True(db.ExecuteCommandEx(sql, ps))
-        db.CloseDB()
-    End Sub
-
-    Private Shared Function Scalar(sql As String) As String
-        Dim db As New ClassData
-        db.OpenDB()
-        Dim t = db.GetDateSetNoName(sql).Tables(0)
-        db.CloseDB()
-        Return If(t.Rows.Count = 0, Nothing, t.Rows(0)(0).ToString())
-    End Function
-
-    Private Shared Sub Raise(c As Control, handler As String, args As EventArgs)
-        GetType(Control).GetMethod(handler, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(c, {args})
-    End Sub
-
     ' Alt+L as the form's KeyUp sees it (raised here: under Mono the main window's menu strip takes Alt+letter).
     Private Shared Sub AltL(f As Form)
         Raise(f, "OnKeyUp", New KeyEventArgs(Keys.Alt Or Keys.L))

@@ -5,11 +5,7 @@ Public Class ExcelTests
     <Fact>
     Public Sub ProductListExportedGivesCsvWhoseRowsMatchTheGrid()
         UI.Run(Sub()
-                   Dim login = UI.StartProgram()
-                   login.ManageRadioButton.Checked = True
-                   login.TextBox1.Text = "admin"
-                   login.TextBox2.Text = "123"
-                   login.LoginButton.PerformClick()
+                   UI.LogInAsAdmin()
                    Dim data As New ClassData
                    data.OpenDB()
                    For Each product In {"'690001','钢笔A','办公用, ""好用""'", "'690002','墨水B','瓶装'"}

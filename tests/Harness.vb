@@ -12,6 +12,14 @@
 '                               with what a test put in UI.Replies first (e.g. UI.Replies.Enqueue(DialogResult.Yes)).
 '   UI.OnDialog(Sub(f) ...)     when the next modal form (ShowDialog) opens, runs this on it; the form is closed
 '                               afterwards unless the action closed it. Queue one per dialog the test expects.
+'   UI.LogInAsAdmin()           UI.StartProgram(), then logs in on Login as administrator admin/123; returns MainManage.
+'   UI.Raise(c, "OnX", e)       calls control c's protected handler OnX(e), as a user's mouse or keyboard would.
+'   UI.ClickRow(grid, row[, "OnMouseDoubleClick"]), UI.DoubleClickRow(grid, row)   a user's click on a grid row.
+'   UI.Pdfs()                   the PDF files the print queue has written to ~/PDF so far; UI.NewPdfs(before, n)
+'                               waits up to 20 s for n of them not in before and returns those it found.
+'   Database.Scalar(sql)        first value of the query's first row as text (Nothing when there is no row).
+'   Database.Exec(sql, values...)  runs SQL with ? placeholders, the values bound in order; asserts it succeeded.
+' The members of both modules are in reach without the module's name.
 ' The program finds its files in Application.StartupPath, the runner's folder: tests/run runs the runner from
 ' a copy beside this build. Module variables (Modcon) keep their values from test to test, as in one session.
 Imports System.Reflection
@@ -70,6 +78,42 @@ Friend Module UI
         Return Forms.Login
     End Function
 
+    Public Function LogInAsAdmin() As MainManage
+        Dim login = StartProgram()
+        login.ManageRadioButton.Checked = True
+        login.TextBox1.Text = "admin" : login.TextBox2.Text = "123"
+        login.LoginButton.PerformClick()
+        Return Forms.MainManage
+    End Function
+
+    Public Sub Raise(c As Control, handler As String, args As EventArgs)
+        c.GetType().GetMethod(handler, BindingFlags.Instance Or BindingFlags.NonPublic, Nothing, {args.GetType()}, Nothing).Invoke(c, {args})
+    End Sub
+
+    Public Sub ClickRow(grid As DataGridView, row As Integer, Optional handler As String = "OnMouseClick")
+        grid.CurrentCell = grid.Rows(row).Cells(0)
+        Raise(grid, handler, New MouseEventArgs(MouseButtons.Left, 2, 1, 1, 0))
+    End Sub
+
+    Public Sub DoubleClickRow(grid As DataGridView, row As Integer)
+        ClickRow(grid, row, "OnMouseDoubleClick")
+    End Sub
+
+    Public Function Pdfs() As String()
+        Dim dir = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.UserProfile), "PDF")
+        Return If(Directory.Exists(dir), Directory.GetFiles(dir, "*.pdf"), {})
+    End Function
+
+    Public Function NewPdfs(before As String(), count As Integer) As String()
+        Dim found As String() = {}
+        For i = 1 To 100
+            found = Pdfs().Except(before).ToArray()
+            If found.Length >= count Then Exit For
+            Thread.Sleep(200)
+        Next
+        Return found
+    End Function
+
     Private Sub StartThread()
         Dim ready As New ManualResetEventSlim
         Dim t As New Thread(Sub()
@@ -119,5 +163,29 @@ Friend Module UI
             End If
         Next
         Handled.RemoveWhere(Function(x) x.IsDisposed OrElse Not x.Visible)
+    End Sub
+End Module
+
+Friend Module Database
+    Public Function Scalar(sql As String) As String
+        Dim db As New ClassData
+        db.OpenDB()
+        Dim t = db.GetDateSetNoName(sql).Tables(0)
+        db.CloseDB()
+        Return If(t.Rows.Count = 0, Nothing, t.Rows(0)(0).ToString())
+    End Function
+
+    Public Sub Exec(sql As String, ParamArray values() As Object)
+        Dim t = GetType(ClassData).Assembly.GetType("System.Data.OleDb.OleDbParameter")
+        Dim ps = Array.CreateInstance(t, values.Length)
+        For i = 0 To values.Length - 1
+            Dim p = Activator.CreateInstance(t)
+            p.Value = values(i)
+            ps.SetValue(p, i)
+        Next
+        Dim db As Object = New ClassData
+        db.OpenDB()
+        Assert.True(db.ExecuteCommandEx(sql, ps))
+        db.CloseDB()
     End Sub
 End Module

@@ -1,6 +1,3 @@
-Imports System.Reflection
-Imports System.Runtime.ExceptionServices
-
 ' Sellers, suppliers, operators and their classes, through the forms as the main window and the `>>` buttons open them.
 ' The six forms share their designs: the helpers reach their controls by name.
 Public Class PartiesTests
@@ -18,24 +15,6 @@ Public Class PartiesTests
         Return UI.Forms.MainManage
     End Function
 
-    ' UI.OnDialog, with a failure inside the dialog kept to fail the test once the dialog has closed.
-    Private Shared Failure As ExceptionDispatchInfo
-    Private Shared Sub OnDialog(action As Action(Of Form))
-        UI.OnDialog(Sub(f)
-                        Try
-                            action(f)
-                        Catch ex As Exception
-                            If Failure Is Nothing Then Failure = ExceptionDispatchInfo.Capture(ex)
-                        End Try
-                    End Sub)
-    End Sub
-
-    Private Shared Sub Run(body As Action)
-        Failure = Nothing
-        UI.Run(body)
-        If Failure IsNot Nothing Then Failure.Throw()
-    End Sub
-
     Private Shared Function C(f As Form, name As String) As Object
         Return f.Controls.Find(name, True)(0)
     End Function
@@ -52,21 +31,11 @@ Public Class PartiesTests
 
     ' A user's click (or double-click) on a grid row.
     Private Shared Sub ClickRow(f As Form, row As Integer, Optional handler As String = "OnMouseClick")
-        Dim g = Grid(f)
-        g.CurrentCell = g.Rows(row).Cells(0)
-        g.GetType().GetMethod(handler, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(g, {New MouseEventArgs(MouseButtons.Left, 2, 1, 1, 0)})
+        UI.ClickRow(Grid(f), row, handler)
     End Sub
 
     Private Shared Function RowOf(f As Form, value As String) As Integer
         Return Grid(f).Rows.Cast(Of DataGridViewRow)().First(Function(r) r.Cells(1).Value.ToString() = value).Index
-    End Function
-
-    Private Shared Function Scalar(sql As String) As String
-        Dim db As New ClassData
-        db.OpenDB()
-        Dim t = db.GetDateSetNoName(sql).Tables(0)
-        db.CloseDB()
-        Return If(t.Rows.Count = 0, Nothing, t.Rows(0)(0).ToString())
     End Function
 
     ' Add, edit and delete one party on its form.

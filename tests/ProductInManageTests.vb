@@ -1,18 +1,12 @@
 ' Goods-in records (商品入库管理, ProductInManage): lists recorded through ProductIn on a fresh database, then
 ' queried, revoked, edited, summed, exported and printed from the form as the main window opens it.
-Imports System.Reflection
-
 Public Class ProductInManageTests
 
     ' Logs in as admin, adds the named products, suppliers and operators (fixed test rows; an operator's name
     ' starts with 操作, "@2" puts a party in a second class) and records each list through ProductIn: "supplier/operator;product,price,quantity[,store];...".
     ' Returns the goods-in form opened from the main window's menu, its query set to today.
     Private Shared Function Prepare(ParamArray lists() As String) As ProductInManage
-        Dim login = UI.StartProgram()
-        login.ManageRadioButton.Checked = True
-        login.TextBox1.Text = "admin"
-        login.TextBox2.Text = "123"
-        login.LoginButton.PerformClick()
+        UI.LogInAsAdmin()
         Dim data As New ClassData
         data.OpenDB()
         data.ExecuteCommand("insert into SupplierClass (ClassName,ParentID) values('外地供应商',0)")
@@ -67,20 +61,6 @@ Public Class ProductInManageTests
         Return Enumerable.Range(0, box.Items.Count).First(Function(i) box.Items(i).ToString.Contains(part))
     End Function
 
-    Private Shared Function Scalar(sql As String) As String
-        Dim data As New ClassData
-        data.OpenDB()
-        Scalar = data.ExecuteScalar(sql)
-        data.CloseDB()
-    End Function
-
-    Private Shared Sub Execute(sql As String)
-        Dim data As New ClassData
-        data.OpenDB()
-        data.ExecuteCommand(sql)
-        data.CloseDB()
-    End Sub
-
     Private Shared Function Stock(product As String) As Double
         Return CDbl(Scalar("select StoreNum+StoreNum1 from ProductMain where MyName='" & product & "'"))
     End Function
@@ -95,11 +75,6 @@ Public Class ProductInManageTests
         f.ProductInDataGridView.CurrentCell = f.ProductInDataGridView.Rows(row).Cells("商品名称")
     End Sub
 
-    Private Shared Sub DoubleClick(grid As DataGridView, row As Integer)
-        grid.CurrentCell = grid.Rows(row).Cells(0)
-        GetType(Control).GetMethod("OnMouseDoubleClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(grid, {New MouseEventArgs(MouseButtons.Left, 2, 1, 1, 0)})
-    End Sub
-
     Private Shared Function Buttons(c As Control) As IEnumerable(Of Button)
         Return c.Controls.OfType(Of Button).Concat(c.Controls.Cast(Of Control).SelectMany(Function(x) Buttons(x)))
     End Function
@@ -108,7 +83,7 @@ Public Class ProductInManageTests
     Public Sub QueryByDateFindsTodaysListsAndNotOneOutsideTheRange()
         UI.Run(Sub()
                    Dim f = Prepare("甲商;笔,2,10;纸,3,5", "乙商;笔,2.5,4", "甲商;纸,4,1")
-                   Execute("update ProductIn set RecordTime=#" & Now.AddDays(-10).ToString("yyyy-MM-dd HH:mm:ss") & "# where ProductInListID=3")
+                   Exec("update ProductIn set RecordTime=#" & Now.AddDays(-10).ToString("yyyy-MM-dd HH:mm:ss") & "# where ProductInListID=3")
                    f.ByDateTimePicker2.Value = Now
                    f.ShowButton.PerformClick()
                    Assert.Equal({"1|笔|10|甲商", "1|纸|5|甲商", "2|笔|4|乙商"}, Rows(f, "入库单号", "商品名称", "入库数量", "供应商"))
@@ -249,7 +224,7 @@ Public Class ProductInManageTests
     Public Sub EachStatisticsGroupingTotalsTheQuantitiesItShows()
         UI.Run(Sub()
                    Dim f = Prepare("甲商;笔,2,10;纸,3,5", "乙商@2/操作乙@2;笔,2.5,4,1", "甲商;纸,4,1")
-                   Execute("update ProductIn set RecordTime=#" & Now.AddYears(-1).ToString("yyyy-MM-dd HH:mm:ss") & "# where ProductInListID=3")
+                   Exec("update ProductIn set RecordTime=#" & Now.AddYears(-1).ToString("yyyy-MM-dd HH:mm:ss") & "# where ProductInListID=3")
                    f.ByDateTimePicker1.Value = Now.AddYears(-1).AddDays(-1)
                    f.StoreTypeComboBox.SelectedIndex = 2
                    Dim day = Function(r As DataGridViewRow) CDate(r.Cells("入库日期").Value).ToString("yyyyMMdd")
@@ -379,13 +354,13 @@ Public Class ProductInManageTests
                    UI.OnDialog(Sub(d)
                                    Dim users = DirectCast(d, UserManage)
                                    users.ShowAllButton.PerformClick()
-                                   DoubleClick(users.UserDataGridView, users.UserDataGridView.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells(1).Value) = "操作乙").Index)
+                                   DoubleClickRow(users.UserDataGridView, users.UserDataGridView.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells(1).Value) = "操作乙").Index)
                                End Sub)
                    f.UserManageShowButton.PerformClick()
                    UI.OnDialog(Sub(d)
                                    Dim suppliers = DirectCast(d, SupplierManage)
                                    suppliers.ShowAllButton.PerformClick()
-                                   DoubleClick(suppliers.SupplierDataGridView, suppliers.SupplierDataGridView.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells(1).Value) = "甲商").Index)
+                                   DoubleClickRow(suppliers.SupplierDataGridView, suppliers.SupplierDataGridView.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells(1).Value) = "甲商").Index)
                                End Sub)
                    f.SupplierManageShowButton.PerformClick()
                    Assert.Contains(":操作乙-", f.CreatorComboBox.Text)
@@ -403,7 +378,7 @@ Public Class ProductInManageTests
     Public Sub AnOrdinaryOperatorSeesOnlyHisOwnLists()
         UI.Run(Sub()
                    Prepare("甲商;笔,2,10", "乙商/操作乙;纸,3,5")
-                   Execute("update UserMain set UserLevel=3 where UserName='无名用户'")
+                   Exec("update UserMain set UserLevel=3 where UserName='无名用户'")
                    ' logs in anew on the same database, as the login window offers after the main window closes
                    For Each open In Application.OpenForms.Cast(Of Form)().Where(Function(x) Not TypeOf x Is Login).ToList()
                        open.Dispose()

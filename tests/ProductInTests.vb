@@ -1,15 +1,9 @@
 ' Goods in (ProductIn, 商品入库): the jobs through the form as MainManage opens it, logged in as admin, with
 ' two products (螺丝刀 at 12.5 with 5 in stock, 扳手 at 30 with none), then the rules the jobs rest on.
-Imports System.Reflection
-
 Public Class ProductInTests
 
     Private Shared Function Open() As ProductIn
-        Dim login = UI.StartProgram()
-        login.ManageRadioButton.Checked = True
-        login.TextBox1.Text = "admin"
-        login.TextBox2.Text = "123"
-        login.LoginButton.PerformClick()
+        UI.LogInAsAdmin()
         Sql("insert into ProductMain (Barcode,ClassID,MyName,Brand,Model,Standard,Unit,StoreNum,PriceIn,PriceOut,RecordTime,IsValid) values ('6901',1,'螺丝刀','A','M1','10cm','把',5,12.5,20,Now(),1)")
         Sql("insert into ProductMain (Barcode,ClassID,MyName,Brand,Model,Standard,Unit,StoreNum,PriceIn,PriceOut,RecordTime,IsValid) values ('6902',1,'扳手','B','M2','20cm','个',0,30,45,Now(),1)")
         UI.Forms.MainManage.ProductInButton.PerformClick()
@@ -26,15 +20,6 @@ Public Class ProductInTests
         Return table
     End Function
 
-    Private Shared Sub Raise(target As Control, name As String, args As EventArgs)
-        target.GetType().GetMethod(name, BindingFlags.Instance Or BindingFlags.NonPublic, Nothing, {args.GetType()}, Nothing).Invoke(target, {args})
-    End Sub
-
-    Private Shared Sub DoubleClick(grid As DataGridView, row As Integer)
-        grid.CurrentCell = grid.Rows(row).Cells(0)
-        Raise(grid, "OnMouseDoubleClick", New MouseEventArgs(MouseButtons.Left, 2, 5, 5, 0))
-    End Sub
-
     ' The quantity dialog opened by a double-click: type price and quantity, confirm.
     Private Shared Sub Answer(price As String, quantity As String)
         UI.OnDialog(Sub(f)
@@ -49,11 +34,11 @@ Public Class ProductInTests
     Private Shared Sub AddBoth(form As ProductIn)
         form.ShowAllButton.PerformClick()
         Answer(Nothing, "3")
-        DoubleClick(form.ProductDataGridView, 0)
+        DoubleClickRow(form.ProductDataGridView, 0)
         form.ByBarcodeTextBox.Text = "6902"
         Raise(form.ByBarcodeTextBox, "OnKeyPress", New KeyPressEventArgs(ChrW(13)))
         Answer(Nothing, "2")
-        DoubleClick(form.ProductInDataGridView, 1)
+        DoubleClickRow(form.ProductInDataGridView, 1)
     End Sub
 
     Private Shared Function Lines(grid As DataGridView) As String()
@@ -153,7 +138,7 @@ Public Class ProductInTests
                                        box.SubmitButton.PerformClick()
                                        Assert.True(box.Visible)
                                    End Sub)
-                       DoubleClick(form.ProductDataGridView, 0)
+                       DoubleClickRow(form.ProductDataGridView, 0)
                    Next
                    Assert.Equal({"价格不正确!", "数量不正确!", "数量不正确!"}, UI.Seen)
                    Assert.Equal(0, form.ProductInDataGridView.Rows.Count)
@@ -242,13 +227,13 @@ Public Class ProductInTests
                    UI.OnDialog(Sub(f)
                                    Dim m = DirectCast(f, SupplierManage)
                                    m.ShowAllButton.PerformClick()
-                                   DoubleClick(m.SupplierDataGridView, m.SupplierDataGridView.Rows.Cast(Of DataGridViewRow)().First(Function(r) CStr(r.Cells(0).Value) = "2").Index)
+                                   DoubleClickRow(m.SupplierDataGridView, m.SupplierDataGridView.Rows.Cast(Of DataGridViewRow)().First(Function(r) CStr(r.Cells(0).Value) = "2").Index)
                                End Sub)
                    form.SupplierManageShowButton.PerformClick()
                    UI.OnDialog(Sub(f)
                                    Dim m = DirectCast(f, UserManage)
                                    m.ShowAllButton.PerformClick()
-                                   DoubleClick(m.UserDataGridView, m.UserDataGridView.Rows.Cast(Of DataGridViewRow)().First(Function(r) CStr(r.Cells(0).Value) = "2").Index)
+                                   DoubleClickRow(m.UserDataGridView, m.UserDataGridView.Rows.Cast(Of DataGridViewRow)().First(Function(r) CStr(r.Cells(0).Value) = "2").Index)
                                End Sub)
                    form.UserManageShowButton.PerformClick()
                    Assert.Contains("东方批发", form.SupplierComboBox.Text)
@@ -272,7 +257,7 @@ Public Class ProductInTests
                    form.MakeUpLevelComboBox.Text = "1"
                    form.ShowAllButton.PerformClick()
                    Answer(Nothing, "2")
-                   DoubleClick(form.ProductDataGridView, 2)
+                   DoubleClickRow(form.ProductDataGridView, 2)
                    UI.Replies.Enqueue(DialogResult.OK) : UI.Replies.Enqueue(DialogResult.OK) : UI.Replies.Enqueue(DialogResult.No)
                    form.InSubmitButton.PerformClick()
                    Assert.Equal({"1", "-2", "2"}, From r In Sql("select StoreNum from ProductMain order by ID").Rows.Cast(Of DataRow)() Select CStr(r(0)))
@@ -294,7 +279,7 @@ Public Class ProductInTests
                    data.CloseDB()
                    form.ShowAllButton.PerformClick()
                    Answer("11", "1")
-                   DoubleClick(form.ProductDataGridView, 0)
+                   DoubleClickRow(form.ProductDataGridView, 0)
                    Raise(form.ProductDataGridView, "OnMouseClick", New MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0))
                    Assert.NotNull(form.ProductPictureBox.Image)
                    Raise(form.ProductInDataGridView, "OnMouseClick", New MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0))
@@ -314,7 +299,7 @@ Public Class ProductInTests
                    form.ShowAllButton.PerformClick()
                    Dim note = ""
                    UI.OnDialog(Sub(f) note = DirectCast(f, ProductInMsgbox).DescribeTextBox.Text)
-                   DoubleClick(form.ProductDataGridView, 0)
+                   DoubleClickRow(form.ProductDataGridView, 0)
                    Assert.Equal("note of " & Modcon.UserID, note)
                End Sub)
     End Sub

@@ -1,15 +1,10 @@
 Imports System.Drawing
-Imports System.Reflection
 
 ' Products and product classes, through ProductManage as the main window's menu opens it and ProductClassManage
 ' as its `>>` button opens it.
 Public Class ProductManageTests
     Private Shared Function OpenProductManage() As ProductManage
-        Dim f = UI.StartProgram()
-        f.ManageRadioButton.Checked = True
-        f.TextBox1.Text = "admin" : f.TextBox2.Text = "123"
-        f.LoginButton.PerformClick()
-        UI.Forms.MainManage.ProductManageToolStripMenuItem1.PerformClick()
+        UI.LogInAsAdmin().ProductManageToolStripMenuItem1.PerformClick()
         UI.Seen.Clear()
         Return UI.Forms.ProductManage
     End Function
@@ -31,20 +26,6 @@ Public Class ProductManageTests
 
     Private Shared Function Names(pm As ProductManage) As String()
         Return (From r As DataGridViewRow In pm.ProductDataGridView.Rows Select CStr(r.Cells("商品名称").Value)).ToArray()
-    End Function
-
-    ' A user's click (or double-click) on a grid row.
-    Private Shared Sub ClickRow(grid As DataGridView, row As Integer, Optional handler As String = "OnMouseClick")
-        grid.CurrentCell = grid.Rows(row).Cells(0)
-        grid.GetType().GetMethod(handler, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(grid, {New MouseEventArgs(MouseButtons.Left, 2, 1, 1, 0)})
-    End Sub
-
-    Private Shared Function Scalar(sql As String) As String
-        Dim db As New ClassData
-        db.OpenDB()
-        Dim t = db.GetDateSetNoName(sql).Tables(0)
-        db.CloseDB()
-        Return If(t.Rows.Count = 0, Nothing, t.Rows(0)(0).ToString())
     End Function
 
     ' Types a path into the file dialog, as a user would, and presses its Open (or Save) button.

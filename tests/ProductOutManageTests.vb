@@ -1,5 +1,3 @@
-Imports System.Reflection
-
 ' Goods-out records (商品出库管理): the recorded sales as the main window's menu opens them, and what the
 ' form's jobs write.
 Public Class ProductOutManageTests
@@ -7,15 +5,14 @@ Public Class ProductOutManageTests
     ' list 1 sold 2 of it at 3.50, opens 商品出库管理 from its menu item and sets the dates from yesterday
     ' to the day after tomorrow.
     Private Shared Function Open(Optional level As Integer = -1) As ProductOutManage
-        Dim login = UI.StartProgram()
         If level < 0 Then
-            login.ManageRadioButton.Checked = True
-            login.TextBox1.Text = "admin" : login.TextBox2.Text = "123"
+            UI.LogInAsAdmin()
         Else
+            Dim login = UI.StartProgram()
             Exec("insert into UserMain(ClassID,UserName,UserPassWord,UserLevel,ContactName) values(?,?,?,?,?)", 1, "李四", "1", level, "李")
             login.TextBox1.Text = "李四" : login.TextBox2.Text = "1"
+            login.LoginButton.PerformClick()
         End If
-        login.LoginButton.PerformClick()
         Exec("insert into ProductMain(Barcode,ClassID,MyName,Brand,Model,Standard,MyDescribe,SearchWord,Unit,StoreNum,PriceIn,IsValid) values(?,?,?,?,?,?,?,?,?,?,?,?)",
              "690001", 1, "甲", "", "", "", "", "", "个", 1, 2, 1)
         Sale(1, 1, 2, 3.5, 2, Now)
@@ -36,51 +33,15 @@ Public Class ProductOutManageTests
              product, inPrice, outPrice, num, list, time, 1, "", store)
     End Sub
 
-    ' SQL with ? placeholders, the values bound in order through the program's own data class.
-    Private Shared Sub Exec(sql As String, ParamArray values() As Object)
-        Dim t = GetType(ClassData).Assembly.GetType("System.Data.OleDb.OleDbParameter")
-        Dim ps = Array.CreateInstance(t, values.Length)
-        For i = 0 To values.Length - 1
-            Dim p = Activator.CreateInstance(t)
-            p.Value = values(i)
-            ps.SetValue(p, i)
-        Next
-        Dim db As Object = New ClassData
-        db.OpenDB()
-        Assert.True(db.ExecuteCommandEx(sql, ps))
-        db.CloseDB()
-    End Sub
-
-    Private Shared Function Scalar(sql As String) As String
-        Dim db As New ClassData
-        db.OpenDB()
-        Dim t = db.GetDateSetNoName(sql).Tables(0)
-        db.CloseDB()
-        Return If(t.Rows.Count = 0, Nothing, t.Rows(0)(0).ToString())
-    End Function
-
     Private Shared Function Column(f As ProductOutManage, name As String) As String
         Return String.Join("|", From r In f.ProductOutDataGridView.Rows.Cast(Of DataGridViewRow)() Select v = r.Cells(name).Value.ToString())
-    End Function
-
-    Private Shared Sub DoubleClickRow(grid As DataGridView, row As Integer)
-        grid.CurrentCell = grid.Rows(row).Cells(0)
-        grid.GetType().GetMethod("OnMouseDoubleClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(grid, {New MouseEventArgs(MouseButtons.Left, 2, 1, 1, 0)})
-    End Sub
-
-    Private Shared Function Pdfs() As String()
-        Dim dir = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.UserProfile), "PDF")
-        Return If(Directory.Exists(dir), Directory.GetFiles(dir, "*.pdf"), {})
     End Function
 
     ' The whole way as a user goes: 3 bought in at 2.00 on 商品入库, 2 sold at 3.50 on 商品出库, then the record.
     <Fact>
     Public Sub ASaleRecordedThroughTheProgramShowsItsProfitRevokesAndReprints()
         UI.Run(Sub()
-                   Dim login = UI.StartProgram()
-                   login.ManageRadioButton.Checked = True
-                   login.TextBox1.Text = "admin" : login.TextBox2.Text = "123"
-                   login.LoginButton.PerformClick()
+                   UI.LogInAsAdmin()
                    Exec("insert into ProductMain(Barcode,ClassID,MyName,Unit,StoreNum,PriceIn,PriceOut,IsValid) values(?,?,?,?,?,?,?,?)", "690001", 1, "甲", "个", 0, 2, 3.5, 1)
                    UI.Forms.MainManage.ProductInButton.PerformClick()
                    UI.Forms.ProductIn.ShowAllButton.PerformClick()
@@ -118,11 +79,7 @@ Public Class ProductOutManageTests
                    Dim before = Pdfs()
                    UI.OnDialog(Sub(p) p.AcceptButton.PerformClick())
                    f.PrintButton.PerformClick()
-                   For i = 1 To 100
-                       If Pdfs().Except(before).Any() Then Exit For
-                       Threading.Thread.Sleep(200)
-                   Next
-                   Assert.NotEmpty(Pdfs().Except(before))
+                   Assert.NotEmpty(NewPdfs(before, 1))
                    f.SelectRevokeButton.PerformClick()
                    Assert.Equal("3", Scalar("select StoreNum from ProductMain"))
                End Sub)

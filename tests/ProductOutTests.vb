@@ -1,52 +1,14 @@
-Imports System.Reflection
-
 ' Goods out (商品出库): the sales list as the main window opens it, its dialogs and what it writes.
 Public Class ProductOutTests
     ' Logs in as admin, puts a product in stock (in 5, out 8, 3 in the main store) and opens 商品出库 from its button.
     Private Shared Function Open() As ProductOut
-        Dim f = UI.StartProgram()
-        f.ManageRadioButton.Checked = True
-        f.TextBox1.Text = "admin" : f.TextBox2.Text = "123"
-        f.LoginButton.PerformClick()
+        UI.LogInAsAdmin()
         Exec("insert into ProductMain(Barcode,ClassID,MyName,Brand,Model,Standard,MyDescribe,PackageNum,Unit,StoreNum,PriceIn,PriceOut,Price1,RecordTime,IsValid) values(?,?,?,?,?,?,?,?,?,?,?,?,?,?,?)",
              "6901", 1, "测试笔", "牌", "M1", "S1", "蓝色", 10, "个", 3, 5, 8, 7, Now, 1)
         UI.Forms.MainManage.ProductOutButton.PerformClick()
         UI.Seen.Clear()
         Return UI.Forms.ProductOut
     End Function
-
-    ' SQL with ? placeholders, the values bound in order through the program's own data class.
-    Private Shared Sub Exec(sql As String, ParamArray values() As Object)
-        Dim t = GetType(ClassData).Assembly.GetType("System.Data.OleDb.OleDbParameter")
-        Dim ps = Array.CreateInstance(t, values.Length)
-        For i = 0 To values.Length - 1
-            Dim p = Activator.CreateInstance(t)
-            p.Value = values(i)
-            ps.SetValue(p, i)
-        Next
-        Dim db As Object = New ClassData
-        db.OpenDB()
-        Assert.True(db.ExecuteCommandEx(sql, ps))
-        db.CloseDB()
-    End Sub
-
-    Private Shared Function Scalar(sql As String) As String
-        Dim db As New ClassData
-        db.OpenDB()
-        Dim t = db.GetDateSetNoName(sql).Tables(0)
-        db.CloseDB()
-        Return If(t.Rows.Count = 0, Nothing, t.Rows(0)(0).ToString())
-    End Function
-
-    ' What a user's mouse or keyboard would raise on a control.
-    Private Shared Sub Raise(c As Control, handler As String, args As EventArgs)
-        c.GetType().GetMethod(handler, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(c, {args})
-    End Sub
-
-    Private Shared Sub DoubleClickRow(grid As DataGridView, row As Integer)
-        grid.CurrentCell = grid.Rows(row).Cells(0)
-        Raise(grid, "OnMouseDoubleClick", New MouseEventArgs(MouseButtons.Left, 2, 1, 1, 0))
-    End Sub
 
     Private Shared Sub Scan(f As ProductOut, barcode As String)
         f.ByBarcodeTextBox.Text = barcode
@@ -67,22 +29,6 @@ Public Class ProductOutTests
 
     Private Shared Function Cells(f As ProductOut, row As Integer) As String
         Return String.Join("|", From c In {0, 1, 4, 5, 7} Select s = f.ProductOutDataGridView.Rows(row).Cells(c).Value.ToString())
-    End Function
-
-    Private Shared Function NewPdfs(before As String(), count As Integer) As String()
-        Dim dir = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.UserProfile), "PDF")
-        Dim found As String() = {}
-        For i = 1 To 100
-            If Directory.Exists(dir) Then found = Directory.GetFiles(dir, "*.pdf").Except(before).ToArray()
-            If found.Length >= count Then Exit For
-            Threading.Thread.Sleep(200)
-        Next
-        Return found
-    End Function
-
-    Private Shared Function Pdfs() As String()
-        Dim dir = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.UserProfile), "PDF")
-        Return If(Directory.Exists(dir), Directory.GetFiles(dir, "*.pdf"), {})
     End Function
 
     <Fact>
