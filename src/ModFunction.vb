@@ -16,10 +16,10 @@ Module ModFunction
         End Try
     End Function
 
-    '输入字符串格式化：Nothing、DBNull 为空串，把回车换行符取掉
+    '输入字符串格式化：Nothing、DBNull 为空串，把回车符取掉（换行符留下，打印的表头按行数排版）
     Public Function InStringFormat(ByVal v As Object) As String
         If v Is Nothing OrElse IsDBNull(v) Then Return ""
-        Return v.ToString().Replace(vbCr, "").Replace(vbLf, "")
+        Return v.ToString().Replace(vbCr, "")
     End Function
 
     '表格单元格字符串格式化：同 InStringFormat，再去掉首尾空格

@@ -14,6 +14,13 @@ Public Class ModFunctionTests
     End Sub
 
     <Fact>
+    Public Sub InStringFormatIsNullSafeAndTakesOutCarriageReturnsOnly()
+        Assert.Equal("", ModFunction.InStringFormat(DBNull.Value))
+        ' The print heads are built as lines joined by vbLf and laid out by their line count.
+        Assert.Equal("单号：1" & vbLf & "客户：甲", ModFunction.InStringFormat("单号：1" & vbCrLf & "客户：甲"))
+    End Sub
+
+    <Fact>
     Public Sub CapitalRMBOfZeroFractionLargeAndNegativeAmounts()
         Assert.Equal("零元整", ModFunction.CapitalRMB(0D))
         Assert.Equal("壹佰元零伍分", ModFunction.CapitalRMB(100.05D))
