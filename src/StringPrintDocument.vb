@@ -111,9 +111,12 @@ Public Class StringPrintDocument : Inherits PrintDocument
         ' The base call raises PrintPage first, so any subscribed handlers draw before this
         ' content.
         MyBase.OnPrintPage(ev)
-        ' Mono's print graphics place text in points whatever the page unit, so there both text and lines
-        ' are drawn in points scaled to the 1/100 inch that the code counts in.
-        If Type.GetType("Mono.Runtime") IsNot Nothing Then ev.Graphics.PageUnit = GraphicsUnit.Point : ev.Graphics.ScaleTransform(0.72F, 0.72F)
+        ' Mono's print graphics draw lines in the page unit (1/100 inch) but text in points whatever the page
+        ' unit, and Font.GetHeight(Graphics) follows the page unit only: no unit and scale fit all three. There
+        ' the page is drawn on a 300 dpi bitmap counted in 1/100 inch, put on the print page at the end.
+        Dim PageGraphics As Graphics = Nothing
+        Static PageImage As Bitmap ' kept till the next page: cairo reads it only when the page is sent
+        If Type.GetType("Mono.Runtime") IsNot Nothing Then PageGraphics = ev.Graphics : PageImage = New Bitmap(ev.PageBounds.Width * 3, ev.PageBounds.Height * 3) : ev = New PrintPageEventArgs(Graphics.FromImage(PageImage), ev.MarginBounds, ev.PageBounds, ev.PageSettings) : ev.Graphics.ScaleTransform(3, 3)
 
         Dim Counter As Integer = 0  '计数器
         Dim X_Pos As Single = Modcon.LeftMargin + 10 'X轴从左边距加10个象素开始书写
@@ -854,6 +857,7 @@ Public Class StringPrintDocument : Inherits PrintDocument
         ' All rows are drawn in this single call, and False ends the job here. The side labels are
         ' the only page division this method makes.
         ev.HasMorePages = False
+        If PageGraphics IsNot Nothing Then PageGraphics.DrawImage(PageImage, 0, 0, ev.PageBounds.Width, ev.PageBounds.Height)
     End Sub
 
 End Class

@@ -121,9 +121,12 @@ Public Class StringPrintDocumentSmall
     ''' </summary>
     Protected Overrides Sub OnPrintPage(ByVal ev As System.Drawing.Printing.PrintPageEventArgs)
         MyBase.OnPrintPage(ev)
-        ' Mono's print graphics place text in points whatever the page unit, so there both text and lines
-        ' are drawn in points scaled to the 1/100 inch that the code counts in.
-        If Type.GetType("Mono.Runtime") IsNot Nothing Then ev.Graphics.PageUnit = GraphicsUnit.Point : ev.Graphics.ScaleTransform(0.72F, 0.72F)
+        ' Mono's print graphics draw lines in the page unit (1/100 inch) but text in points whatever the page
+        ' unit, and Font.GetHeight(Graphics) follows the page unit only: no unit and scale fit all three. There
+        ' the page is drawn on a 300 dpi bitmap counted in 1/100 inch, put on the print page at the end.
+        Dim PageGraphics As Graphics = Nothing
+        Static PageImage As Bitmap ' kept till the next page: cairo reads it only when the page is sent
+        If Type.GetType("Mono.Runtime") IsNot Nothing Then PageGraphics = ev.Graphics : PageImage = New Bitmap(ev.PageBounds.Width * 3, ev.PageBounds.Height * 3) : ev = New PrintPageEventArgs(Graphics.FromImage(PageImage), ev.MarginBounds, ev.PageBounds, ev.PageSettings) : ev.Graphics.ScaleTransform(3, 3)
         Dim LineIndex As Integer = 0
 
         Dim HeadStringFormat As StringFormat
@@ -344,6 +347,7 @@ Public Class StringPrintDocumentSmall
             RectY = RectY + rect.Height = Y_unit * Math.Ceiling(StrLen(MyDescribe) / 25)
         End If
         ev.HasMorePages = False
+        If PageGraphics IsNot Nothing Then PageGraphics.DrawImage(PageImage, 0, 0, ev.PageBounds.Width, ev.PageBounds.Height)
     End Sub
 #End Region
 End Class
