@@ -249,10 +249,6 @@ Partial Public Class ProductInManage
 
         If MessageBox.Show("确定撤销当前入库商品？！该操作将还原当前商品库存数据！", "注意", MessageBoxButtons.OKCancel, MessageBoxIcon.Warning) = DialogResult.Cancel Then Exit Sub
 
-        ' The loop addresses rows by index and writes 是否有效 back into them. Clearing the sort stops
-        ' rows from moving under the loop when that value changes.
-        ds.Tables("ProductIn").DefaultView.Sort = ""
-
         If Obj.OpenDB = True Then
             Dim n As Integer
             Dim SelectIndex As Integer = 0
@@ -263,6 +259,10 @@ Partial Public Class ProductInManage
                 MsgBox("当前没有要处理的商品！")
                 Exit Sub
             End If
+            ' The loop addresses rows by index and writes 是否有效 back into them. Clearing the sort stops
+            ' rows from moving under the loop when that value changes.
+            ds.Tables("ProductIn").DefaultView.Sort = ""
+
             Dim DelNum, DelProductNum, DelProductMoney As Decimal
             Dim Sql, StrNum As String
             DelNum = 0 : DelProductNum = 0 : DelProductMoney = 0

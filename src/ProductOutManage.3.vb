@@ -16,9 +16,6 @@ Partial Public Class ProductOutManage
         If MessageBox.Show("确定撤销当前出库商品？！该操作将还原当前商品库存数据！", "注意", MessageBoxButtons.OKCancel, MessageBoxIcon.Warning) = DialogResult.Cancel Then
             Exit Sub
         End If
-        ' The loop below addresses rows by index while it rewrites 是否有效. Clearing the sort keeps
-        ' rows from moving to other indices if the grid shows this view.
-        ds.Tables("ProductOut").DefaultView.Sort = ""
         If Obj.OpenDB Then
             Dim myColumn As Integer
             Dim MyRow As Integer
@@ -34,6 +31,9 @@ Partial Public Class ProductOutManage
                 MsgBox("当前没有要处理的商品！")
                 Exit Sub
             End If
+            ' The loop below addresses rows by index while it rewrites 是否有效. Clearing the sort keeps
+            ' rows from moving to other indices if the grid shows this view.
+            ds.Tables("ProductOut").DefaultView.Sort = ""
             AllCount = 0 : AllNum = 0 : AllPrice = 0
             For m = 0 To MyRow - 1
                 ' Only statuses 1 and 2 are live records. Rows at 0 (already revoked) and at 8 or

@@ -165,6 +165,16 @@ Public Class ProductInManageTests
     End Sub
 
     <Fact>
+    Public Sub RevokingAllBeforeAQuerySaysThereIsNothingToRevoke()
+        UI.Run(Sub()
+                   Dim f = Prepare("甲商;笔,2,10")
+                   f.RevokeButton.PerformClick()
+                   Assert.Equal("当前没有要处理的商品！", UI.Seen.Last())
+                   Assert.Equal({10.0, 1.0}, {Stock("笔"), CDbl(Scalar("select IsValid from ProductIn"))})
+               End Sub)
+    End Sub
+
+    <Fact>
     Public Sub EditingALineThroughItsDialogMovesTheStockByTheDifference()
         UI.Run(Sub()
                    Dim f = Prepare("甲商;笔,2,10;纸,3,5")

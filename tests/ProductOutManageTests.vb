@@ -169,6 +169,16 @@ Public Class ProductOutManageTests
     End Sub
 
     <Fact>
+    Public Sub RevokingAllBeforeAQuerySaysThereIsNothingToRevoke()
+        UI.Run(Sub()
+                   Dim f = Open()
+                   f.RevokeButton.PerformClick()
+                   Assert.Equal("当前没有要处理的商品！", UI.Seen.Last())
+                   Assert.Equal("1|1", Scalar("select StoreNum from ProductMain") & "|" & Scalar("select IsValid from ProductOut"))
+               End Sub)
+    End Sub
+
+    <Fact>
     Public Sub EditingALineThroughTheDialogMovesTheStockByTheDifference()
         UI.Run(Sub()
                    Dim f = Open()
