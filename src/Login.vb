@@ -177,10 +177,10 @@ Public Class Login
             Else
                 LoginCheckStr = 0
                 TryLoginNum = TryLoginNum - 1
+                o = MsgBox("密码和账号不符，请重试，并检查该账号是否存在。" & vbLf & "你当前还有" & TryLoginNum & "次尝试登录机会！", MsgBoxStyle.Information, "系统登录失败")
                 If TryLoginNum <= 0 Then
                     Me.Close()
                 End If
-                o = MsgBox("密码和账号不符，请重试，并检查该账号是否存在。" & vbLf & "你当前还有" & TryLoginNum & "次尝试登录机会！", MsgBoxStyle.Information, "系统登录失败")
 
             End If
             ttData.CloseDB()      '操作完后关闭数据库

@@ -31,18 +31,22 @@ Public Class DatabaseTests
     End Sub
 
     <Fact>
-    Public Sub WrongPasswordCountsDownAndEmptyNameIsRefused()
+    Public Sub WrongPasswordCountsDownToClosingAndEmptyNameIsRefused()
         UI.Run(Sub()
                    Dim login = UI.StartProgram()
                    Modcon.TryLoginNum = 5
+                   AddHandler login.FormClosed, Sub() UI.Seen.Add("[closed]")
                    login.ManageRadioButton.Checked = True
-                   login.TextBox1.Text = "admin"
-                   login.TextBox2.Text = "1234"
-                   login.LoginButton.PerformClick()
                    login.TextBox1.Text = ""
                    login.LoginButton.PerformClick()
-                   Assert.Equal({"密码和账号不符，请重试，并检查该账号是否存在。" & vbLf & "你当前还有4次尝试登录机会！", "用户名不能为空"}, UI.Seen)
-                   Assert.True(login.Visible)
+                   login.TextBox1.Text = "admin"
+                   login.TextBox2.Text = "1234"
+                   For i = 1 To 5
+                       login.LoginButton.PerformClick()
+                   Next
+                   Modcon.TryLoginNum = 5
+                   Dim tries = From n In {4, 3, 2, 1, 0} Select "密码和账号不符，请重试，并检查该账号是否存在。" & vbLf & "你当前还有" & n & "次尝试登录机会！"
+                   Assert.Equal({"用户名不能为空"}.Concat(tries).Concat({"[closed]"}), UI.Seen)
                End Sub)
     End Sub
 
