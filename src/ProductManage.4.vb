@@ -139,7 +139,13 @@ Partial Public Class ProductManage
         ' one, so the pictures get their column here.
         If ByProductPictureCheckBox.Checked And Not ProductDataGridView.Columns.Contains("商品图片") Then
             ProductDataGridView.Columns.Add(New DataGridViewImageColumn With {.Name = "商品图片", .HeaderText = "商品图片", .DataPropertyName = "商品图片"})
-            AddHandler ProductDataGridView.CellFormatting, Sub(s, a) If ProductDataGridView.Columns(a.ColumnIndex).Name = "商品图片" AndAlso Not TypeOf a.Value Is Byte() Then a.Value = Nothing : a.FormattingApplied = True
+            Static Hooked As Boolean
+            If Not Hooked Then
+                AddHandler ProductDataGridView.CellFormatting, Sub(s, a) If ProductDataGridView.Columns(a.ColumnIndex).Name = "商品图片" AndAlso Not TypeOf a.Value Is Byte() Then a.Value = Nothing : a.FormattingApplied = True
+                ' The next listing's columns would come after this one: it goes, so that 商品ID is column 0 again.
+                AddHandler ProductDataGridView.DataSourceChanged, Sub() If ProductDataGridView.Columns.Contains("商品图片") Then ProductDataGridView.Columns.Remove("商品图片")
+            End If
+            Hooked = True
         End If
         If ByProductPictureCheckBox.Checked Then
             ProductDataGridView.AutoSizeColumnsMode = DataGridViewAutoSizeColumnsMode.None

@@ -172,6 +172,20 @@ Public Class ProductManageTests
     End Sub
 
     <Fact>
+    Public Sub AfterAPictureListingARowClickInTheNextListingLoadsItsProduct()
+        UI.Run(Sub()
+                   Dim pm = OpenProductManage()
+                   AddProduct(pm, "可口可乐", "3.5")
+                   AddProduct(pm, "雪碧", "3")
+                   pm.ByProductPictureCheckBox.Checked = True
+                   pm.ShowButton.PerformClick()
+                   pm.ShowAllButton.PerformClick()
+                   ClickRow(pm.ProductDataGridView, 1)
+                   Assert.Equal("雪碧", pm.NameTextBox.Text)
+               End Sub)
+    End Sub
+
+    <Fact>
     Public Sub RecipeIsTakenFromAnInDraftList()
         UI.Run(Sub()
                    Dim pm = OpenProductManage()
