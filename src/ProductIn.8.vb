@@ -76,7 +76,10 @@ Partial Public Class ProductIn
         End If
 
         '商品数量统计
+        ' The recount sets MoneyInPut to 0; the amount paid in the settlement window stays for the ticket.
+        Dim MoneyPaid As Decimal = MoneyInPut
         Call ProductCount()
+        MoneyInPut = MoneyPaid
         ' Read the label only after ProductCount has run. The printed count is whatever the label
         ' holds at that moment.
         ContentBig3_Print = "       " & ProductCountLabel.Text
@@ -232,7 +235,10 @@ Partial Public Class ProductIn
         ContentSmall2 = "单号" & PLID & " 操作" & CreatorID + vbLf
         ContentSmall2 = ContentSmall2 & "时间" & Now.ToString("yyyyMMdd HH:mm:ss") & " 项目" & SupplierID + vbLf
         ContentSmall2Rows = 3
+        ' The recount sets MoneyInPut to 0; the amount paid in the settlement window stays for the ticket.
+        Dim MoneyPaid As Decimal = MoneyInPut
         Call ProductCount()
+        MoneyInPut = MoneyPaid
         ContentSmall3_Print = "       " & ProductCountLabel.Text
         '计算实款
         ContentBig1 = "实款：" & MoneyInPut.ToString("#,##0.00")

@@ -59,7 +59,10 @@ Partial Public Class ProductOut
             End If
         End If
         '计数行
+        ' The recount sets MoneyInPut to 0; the amount paid in the settlement window stays for the ticket.
+        Dim MoneyPaid As Decimal = MoneyInPut
         ProductCount()
+        MoneyInPut = MoneyPaid
         CountNote &= "       " & ProductCountLabel.Text
         '备注及操作员等
         DescribeList = vbLf & "白单(存根)          红单(客户)          黄单(回单)          蓝单(____)" & vbLf & "打单员：" & CreatorName & " 业务员：________ 仓管员：________ 检货员：________ (收/发)货员：________"
@@ -186,7 +189,10 @@ Partial Public Class ProductOut
         NoteList &= "时间" & Now.ToString("yyyyMMdd HH:mm:ss") & " 项目" & SellerID & vbLf
         ManageHline = 3
         '计数行
+        ' The recount sets MoneyInPut to 0; the amount paid in the settlement window stays for the ticket.
+        Dim MoneyPaid As Decimal = MoneyInPut
         ProductCount()
+        MoneyInPut = MoneyPaid
         CountNote &= "       " & ProductCountLabel.Text
         '备注及操作员等
         DescribeList = "实款：" & MoneyInPut.ToString("#,##0.00") & vbLf & "应款：" & MoneyCount.ToString("#,##0.00") & "  找回：" & (MoneyInPut - MoneyCount).ToString("#,##0.00")

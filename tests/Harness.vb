@@ -17,6 +17,7 @@
 '   UI.ClickRow(grid, row[, "OnMouseDoubleClick"]), UI.DoubleClickRow(grid, row)   a user's click on a grid row.
 '   UI.Pdfs()                   the PDF files the print queue has written to ~/PDF so far; UI.NewPdfs(before, n)
 '                               waits up to 20 s for n of them not in before and returns those it found.
+'   UI.TicketEnd(dialog)        the closing lines (实款, 应款, 找回) of the ticket that this print dialog is to print.
 '   Database.Scalar(sql)        first value of the query's first row as text (Nothing when there is no row).
 '   Database.Exec(sql, values...)  runs SQL with ? placeholders, the values bound in order; asserts it succeeded.
 ' The members of both modules are in reach without the module's name.
@@ -112,6 +113,12 @@ Friend Module UI
             Thread.Sleep(200)
         Next
         Return found
+    End Function
+
+    Public Function TicketEnd(dialog As Form) As String
+        Dim flags = BindingFlags.NonPublic Or BindingFlags.Instance
+        Dim document = DirectCast(dialog.GetType().GetField("owner", flags).GetValue(dialog), PrintDialog).Document
+        Return CStr(GetType(StringPrintDocumentSmall).GetField("StrEnd", flags).GetValue(document))
     End Function
 
     Private Sub StartThread()

@@ -83,11 +83,12 @@ Public Class ProductInTests
     End Sub
 
     <Fact>
-    Public Sub SettlingShowsTheChangeThenRecords()
+    Public Sub SettlingShowsTheChangeThenRecordsAndTheTicketShowsThePaidAmount()
         UI.Run(Sub()
                    Dim form = Open()
                    AddBoth(form)
-                   Dim change = "", capital = ""
+                   Modcon.PrintType = 2
+                   Dim change = "", capital = "", ticket = ""
                    UI.OnDialog(Sub(f)
                                    Dim money = DirectCast(f, MoneyCountForm)
                                    money.InPutMoneyTextBox.Text = "100"
@@ -95,9 +96,13 @@ Public Class ProductInTests
                                    capital = money.MoneyResultLabel.Text
                                    money.MoneyCountOKButton.PerformClick()
                                End Sub)
+                   ' The print dialogs of the list and of the ticket, both cancelled.
+                   UI.OnDialog(Sub(p) p.Close())
+                   UI.OnDialog(Sub(p) ticket = TicketEnd(p))
                    UI.Replies.Enqueue(DialogResult.OK) : UI.Replies.Enqueue(DialogResult.Yes)
                    Raise(form, "OnKeyUp", New KeyEventArgs(Keys.F6))
                    Assert.Equal("2.50", change)
+                   Assert.Equal("实款：100.00" & vbLf & "应款：97.50  找回：2.50", ticket)
                    Assert.Equal(ModFunction.CapitalRMB(2.5D), capital)
                    Assert.Equal("确认入库并打印？", UI.Seen(0))
                    Assert.Equal("是否清空当前入库表单再进行下一单？", UI.Seen.Last())

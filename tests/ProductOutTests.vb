@@ -172,7 +172,7 @@ Public Class ProductOutTests
     End Sub
 
     <Fact>
-    Public Sub F6SettlesThenSavesAndPrintsTheListAndTheTicket()
+    Public Sub F6SettlesThenSavesAndPrintsTheListAndTheTicketWithThePaidAmount()
         UI.Run(Sub()
                    Dim f = Open()
                    Modcon.PrintType = 2
@@ -185,15 +185,19 @@ Public Class ProductOutTests
                                    Assert.Equal("4.00", c.MoneyResultTextBox.Text)
                                    c.MoneyCountOKButton.PerformClick()
                                End Sub)
-                   For i = 1 To 2
-                       UI.OnDialog(Sub(p) p.AcceptButton.PerformClick())
-                   Next
+                   Dim ticket = ""
+                   UI.OnDialog(Sub(p) p.AcceptButton.PerformClick())
+                   UI.OnDialog(Sub(p)
+                                   ticket = TicketEnd(p)
+                                   p.AcceptButton.PerformClick()
+                               End Sub)
                    UI.Replies.Enqueue(DialogResult.OK) : UI.Replies.Enqueue(DialogResult.Yes)
                    Raise(f, "OnKeyUp", New KeyEventArgs(Keys.F6))
                    Assert.Equal({"确认出库并打印？", "是否清空当前出库表单再进行下一单？"}, UI.Seen)
                    Assert.Equal("1", Scalar("select StoreNum from ProductMain where ID=1"))
                    Assert.Equal(0, f.ProductOutDataGridView.RowCount)
                    Assert.Equal(2, NewPdfs(before, 2).Length)
+                   Assert.Equal("实款：20.00" & vbLf & "应款：16.00  找回：4.00", ticket)
                End Sub)
     End Sub
 
