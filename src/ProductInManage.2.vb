@@ -257,6 +257,7 @@ Partial Public Class ProductInManage
             Dim RowCount As Integer = ProductInDataGridView.Rows.Count
             If RowCount <= 0 Then
                 MsgBox("当前没有要处理的商品！")
+                Obj.CloseDB()
                 Exit Sub
             End If
             ' The loop addresses rows by index and writes 是否有效 back into them. Clearing the sort stops

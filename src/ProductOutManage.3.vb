@@ -29,6 +29,7 @@ Partial Public Class ProductOutManage
             MyRow = ProductOutDataGridView.Rows.Count
             If MyRow <= 0 Then
                 MsgBox("当前没有要处理的商品！")
+                Obj.CloseDB()
                 Exit Sub
             End If
             ' The loop below addresses rows by index while it rewrites 是否有效. Clearing the sort keeps

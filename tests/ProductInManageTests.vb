@@ -165,12 +165,15 @@ Public Class ProductInManageTests
     End Sub
 
     <Fact>
-    Public Sub RevokingAllBeforeAQuerySaysThereIsNothingToRevoke()
+    Public Sub RevokingAllBeforeAQuerySaysThereIsNothingToRevokeAndAfterItRevokes()
         UI.Run(Sub()
                    Dim f = Prepare("甲商;笔,2,10")
                    f.RevokeButton.PerformClick()
                    Assert.Equal("当前没有要处理的商品！", UI.Seen.Last())
                    Assert.Equal({10.0, 1.0}, {Stock("笔"), CDbl(Scalar("select IsValid from ProductIn"))})
+                   f.ShowButton.PerformClick()
+                   f.RevokeButton.PerformClick()
+                   Assert.Equal({0.0, 0.0}, {Stock("笔"), CDbl(Scalar("select IsValid from ProductIn"))})
                End Sub)
     End Sub
 

@@ -169,12 +169,15 @@ Public Class ProductOutManageTests
     End Sub
 
     <Fact>
-    Public Sub RevokingAllBeforeAQuerySaysThereIsNothingToRevoke()
+    Public Sub RevokingAllBeforeAQuerySaysThereIsNothingToRevokeAndAfterItRevokes()
         UI.Run(Sub()
                    Dim f = Open()
                    f.RevokeButton.PerformClick()
                    Assert.Equal("当前没有要处理的商品！", UI.Seen.Last())
                    Assert.Equal("1|1", Scalar("select StoreNum from ProductMain") & "|" & Scalar("select IsValid from ProductOut"))
+                   f.ShowButton.PerformClick()
+                   f.RevokeButton.PerformClick()
+                   Assert.Equal("3|0", Scalar("select StoreNum from ProductMain") & "|" & Scalar("select IsValid from ProductOut"))
                End Sub)
     End Sub
 
