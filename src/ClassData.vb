@@ -182,6 +182,7 @@ Public Class ClassData
             cmd.Transaction.Commit()
             Return True
         Catch sqlEx As System.Data.OleDb.OleDbException
+            cmd.Transaction.Rollback()
             ErrorMessage(sqlEx, "数据库", "DBA" & sSqlCommand)
             Return False
         End Try
@@ -192,12 +193,14 @@ Public Class ClassData
         Dim cmd As New System.Data.OleDb.OleDbCommand(sSqlCommand, m_Connection, m_Connection.BeginTransaction())
         Try
             Dim sResult As String
-            sResult = cmd.ExecuteScalar
+            Dim oResult As Object = cmd.ExecuteScalar
+            If Not IsDBNull(oResult) Then sResult = oResult
             cmd.Transaction.Commit()
             Return sResult
         Catch sqlEx As System.Data.OleDb.OleDbException
+            cmd.Transaction.Rollback()
             ErrorMessage(sqlEx, "数据库", "DBA" & sSqlCommand)
-            Return False
+            Return Nothing
         End Try
     End Function
 
@@ -253,8 +256,12 @@ Public Class ClassData
             sqlCmd.Transaction.Commit()
             Return True
         Catch oleEx As OleDbException
+            sqlCmd.Transaction.Rollback()
             ErrorMessage(oleEx, "数据库", "DBA")
             Return False
+        Catch ex As Exception
+            sqlCmd.Transaction.Rollback()
+            Throw
         End Try
     End Function
 
@@ -271,6 +278,7 @@ Public Class ClassData
             sqlCmd.Transaction.Commit()
             Return True
         Catch oleEx As OleDbException
+            sqlCmd.Transaction.Rollback()
             ErrorMessage(oleEx, "数据库", "DBA")
             Return False
         End Try

@@ -66,6 +66,10 @@ Namespace Global.System.Data.OleDb
         Public Sub Commit()
             OleDbException.Wrap(Sub() Sqlite.Commit())
         End Sub
+
+        Public Sub Rollback()
+            OleDbException.Wrap(Sub() Sqlite.Rollback())
+        End Sub
     End Class
 
     ' SQLite's errors reach the callers as the OLE DB error they catch.
