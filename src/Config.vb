@@ -59,14 +59,11 @@ Public Class Config
         PriceTypeArrayTextBox.Text = PriceTypeArray
         StoreTypeArrayTextBox.Text = StoreTypeArray
         '开始加载默认操作员
-        LoadCreator(0)
+        LoadCreator(DefaultUserId)
         ' If this leaves no item selected, saving keeps the stored default user, as shown in
         ' EditButton_Click.
-        CreatorComboBox.Text = CStr(DefaultUserId)
-        LoadSupplier(0)
-        SupplierComboBox.Text = CStr(DefaultSupplierId)
-        LoadSeller(0)
-        SellerComboBox.Text = CStr(DefaultSellerId)
+        LoadSupplier(DefaultSupplierId)
+        LoadSeller(DefaultSellerId)
         ' Any value outside 1 to 3 shows as A4 only, which is saved back as 0.
         Select Case PrintType
             Case 1
@@ -309,6 +306,7 @@ Public Class Config
                 RefreshCommonConfig()
             End If
         Catch ex As Exception
+            [MyClass].CloseDB()
             MsgBox("操作失败!")
         End Try
     End Sub
@@ -346,6 +344,7 @@ Public Class Config
         Dim ThisClass As New ClassData
         Dim I As Integer = 0
         If ThisClass.OpenDB = True Then
+            Try
             ' The inner join leaves out suppliers whose ClassID has no matching SupplierClass row.
             ThisDs = ThisClass.GetDateSet("select A.ID as 供应商ID,A.MyName as 名称,B.ClassName as 类别,A.UserLevel as 等级,A.Telephone as 电话,A.ContactName as 联系人,A.Address as 地址 from SupplierMain A,SupplierClass B Where A.ClassID=B.ClassID Order by B.InOrder,B.className,A.myName", "Supplier")
             For Each DR As System.Data.DataRow In ThisDs.Tables("Supplier").Rows
@@ -355,7 +354,9 @@ Public Class Config
                 End If
                 I += 1
             Next
-            ThisClass.CloseDB()
+            Finally
+                ThisClass.CloseDB()
+            End Try
         End If
     End Sub
 
@@ -365,6 +366,7 @@ Public Class Config
         Dim ThisClass As New ClassData
         Dim I As Integer = 0
         If ThisClass.OpenDB = True Then
+            Try
             ' Users without a matching UserClass row are not listed.
             ThisDs = ThisClass.GetDateSet("select A.ID as 用户ID,A.UserName as 用户名,A.ContactName as 名称,B.ClassName as 类别 from UserMain A,UserClass B Where A.ClassID=B.ClassID order by B.InOrder,B.ClassName,A.UserName", "Creator")
             For Each DR As System.Data.DataRow In ThisDs.Tables("Creator").Rows
@@ -374,7 +376,9 @@ Public Class Config
                 End If
                 I += 1
             Next
-            ThisClass.CloseDB()
+            Finally
+                ThisClass.CloseDB()
+            End Try
         End If
     End Sub
 
@@ -384,6 +388,7 @@ Public Class Config
         Dim ThisClass As New ClassData
         Dim I As Integer = 0
         If ThisClass.OpenDB = True Then
+            Try
             ' Agents without a matching SellerClass row are not listed.
             ThisDs = ThisClass.GetDateSet("select A.ID as 代理商ID,A.MyName as 名称,B.ClassName as 类别,A.UserLevel as 等级,A.Telephone as 电话,A.ContactName as 联系人,A.Address as 地址 from SellerMain A,SellerClass B Where A.ClassID=B.ClassID order by B.InOrder,B.className,A.myName ", "Seller")
             For Each DR As System.Data.DataRow In ThisDs.Tables("Seller").Rows
@@ -393,7 +398,9 @@ Public Class Config
                 End If
                 I += 1
             Next
-            ThisClass.CloseDB()
+            Finally
+                ThisClass.CloseDB()
+            End Try
         End If
     End Sub
 

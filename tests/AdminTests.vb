@@ -96,6 +96,7 @@ Public Class AdminTests
                    Dim m = LogIn()
                    OpenOther(m.ConfigButton, Sub(f)
                                                  Dim c = DirectCast(f, Config)
+                                                 Assert.Equal(CStr(Modcon.DefaultSupplierId), DirectCast(c.SupplierComboBox.SelectedItem, item).value)
                                                  c.CompanyNameTextBox.Text = "测试商店"
                                                  c.PriceTypeArrayTextBox.Text &= "|新价"
                                                  c.StoreTypeArrayTextBox.Text &= "|二库"
