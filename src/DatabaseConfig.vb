@@ -92,6 +92,7 @@ Public Class DatabaseConfig
         If acceeConnection.State <> ConnectionState.Open Then
             Try
                 acceeConnection.Open()
+                acceeConnection.Close()
                 MsgBox("连接成功！")
             Catch ex As Exception
                 MsgBox("连接失败！")
@@ -192,12 +193,14 @@ Public Class DatabaseConfig
             Catch ex As SqlClient.SqlException
                 MessageBox.Show(ex.Message.ToString)
                 MsgBox("数据库创建失败！" & vbLf & "如有其它问题，请联系技术人员(www.sample-soft.example)！")
+                sqlcommand.Dispose()
+                sqlconnection.Close()
                 Exit Sub
             End Try
             sqlcommand.Dispose()
             sqlconnection.Close()
 
-            Modcon.ConnectString = "Data Source=127.0.0.1;Initial Catalog=" & Trim(DatabaseNameTextBox.Text) & ";Persist Security Info=True;User ID=" & Trim(DatabaseUserTextBox.Text) & ";Password=" & Trim(DatabasePasswordTextBox.Text) & ""
+            Modcon.ConnectString = "Data Source=.;Initial Catalog=" & Trim(DatabaseNameTextBox.Text) & ";Persist Security Info=True;User ID=" & Trim(DatabaseUserTextBox.Text) & ";Password=" & Trim(DatabasePasswordTextBox.Text) & ""
             CreateTable()
             CreateDatabaseButton.Visible = False
         End If
@@ -362,7 +365,7 @@ Public Class DatabaseConfig
             table14 = "create   table  ProductOutList(ID  int identity(1,1) primary key ,CreatorID Int default 0,SellerID Int default 0,RecordTime DateTime,MyDescribe Nvarchar(50))"
 
             table15 = "create   table  Config(ID  int identity(1,1) primary key ,CompanyName Nvarchar(50),ContactName Nvarchar(20),Telephone Nvarchar(50),Facsimile Nvarchar(50), MobileTelephone Nvarchar(50),PostalCode Nvarchar(10),Address Nvarchar(100),WebAddress Nvarchar(100),MyDescribe Nvarchar(250),MyNote Nvarchar(250),OtherInfo  Nvarchar(250),LeftMargin Int default 0,TopMargin Int default 0)"
-            data2 = "insert into Config (CompanyName,ContactName,Telephone,Facsimile,MobileTelephone,PostalCode,Address,WebAddress,MyDescribe,MyNote,OtherInfo,LeftMargin,RightMargin) values('ZS8进销存管理系统','示例','000-0000000','000-0000000','000-0000000','510000','中国广东','http://www.sample-soft.example/','备注：本公司以电脑出单为准，请保留原单。          示例科技(TEL:000-0000000)','','',5,5) "
+            data2 = "insert into Config (CompanyName,ContactName,Telephone,Facsimile,MobileTelephone,PostalCode,Address,WebAddress,MyDescribe,MyNote,OtherInfo,LeftMargin,TopMargin) values('ZS8进销存管理系统','示例','000-0000000','000-0000000','000-0000000','510000','中国广东','http://www.sample-soft.example/','备注：本公司以电脑出单为准，请保留原单。          示例科技(TEL:000-0000000)','','',5,5) "
             ' The quoted numbers such as '1' go into int columns and depend on implicit
             ' conversion. The starter row is stored with the plain text password '123', not a
             ' hash.
@@ -387,7 +390,7 @@ Public Class DatabaseConfig
             table14 = "create   table  ProductOutList(ID  int identity(1,1) primary key ,CreatorID Int default 0,SellerID Int default 0,RecordTime DateTime,MyDescribe Nvarchar(50))"
 
             table15 = "create   table  Config(ID  int identity(1,1) primary key ,CompanyName Nvarchar(50),ContactName Nvarchar(20),Telephone Nvarchar(50),Facsimile Nvarchar(50), MobileTelephone Nvarchar(50),PostalCode Nvarchar(10),Address Nvarchar(100),WebAddress Nvarchar(100),MyDescribe Nvarchar(250),MyNote Nvarchar(250),OtherInfo  Nvarchar(250),LeftMargin Int default 0,TopMargin Int default 0)"
-            data2 = "insert into Config (CompanyName,ContactName,Telephone,Facsimile,MobileTelephone,PostalCode,Address,WebAddress,MyDescribe,MyNote,OtherInfo,LeftMargin,RightMargin) values('ZS8进销存管理系统','示例','000-0000000','000-0000000','000-0000000','510000','中国广东','http://www.sample-soft.example/','备注：本公司以电脑出单为准，请保留原单。          示例科技(TEL:000-0000000)','','',5,5) "
+            data2 = "insert into Config (CompanyName,ContactName,Telephone,Facsimile,MobileTelephone,PostalCode,Address,WebAddress,MyDescribe,MyNote,OtherInfo,LeftMargin,TopMargin) values('ZS8进销存管理系统','示例','000-0000000','000-0000000','000-0000000','510000','中国广东','http://www.sample-soft.example/','备注：本公司以电脑出单为准，请保留原单。          示例科技(TEL:000-0000000)','','',5,5) "
             data3 = "insert into UserMain(ClassID,UserName,UserPassWord,UserLevel,ContactName,Area,Telephone,Address,MyDescribe) values('1','无名用户','123','1','NoName','NoArea','NoTelphone','NoAddress','NoDescribe')"
             data9 = "insert into SupplierMain(MyName,ClassID,UserLevel,Area,ContactName,Telephone,Address,MyDescribe) values('无名供应商','1','1','NoArea','NoName','NoTelephone','NoAddress','NoDescribe')"
             data7 = "insert into SellerMain(MyName,ClassID,UserLevel,Area,ContactName,Telephone,Address,MyDescribe)  values('无名代理商','1','1','NoArea','NoName','NoTelephone','NoAddress','NoDescribe')"
