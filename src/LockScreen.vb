@@ -2,7 +2,18 @@ Imports System.Drawing.Bitmap
 
 Public Class LockScreen
 
+    Private PasswordUnlocked As Boolean = False
+
+    Private Sub LockSreen_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
+        If e.CloseReason = CloseReason.UserClosing And Not PasswordUnlocked Then
+            If Not (LockScreenPassword = "" Or LockScreenPassword Is Nothing Or RoleCheck(UserLevel, "EditConfig") = False) Then
+                e.Cancel = True
+            End If
+        End If
+    End Sub
+
     Private Sub LockSreen_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
+        PasswordUnlocked = False
         sender.ImeMode = Windows.Forms.ImeMode.OnHalf
         Me.Icon = New Icon(Application.StartupPath & "\" & "ZalmeLia.ico")
         Me.Text = "系统锁定 -" & SoftInfo
@@ -35,6 +46,7 @@ Public Class LockScreen
             LockPasswordTextBox.Text = ""
             Timer1.Enabled = False
             Timer1.Stop()
+            PasswordUnlocked = True
             Me.Close()
         Else
             MsgBox("解锁密码错误，请重新输入！你还可以尝试" & TryUnLockLockScreenNum & "次。")

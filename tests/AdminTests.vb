@@ -154,7 +154,7 @@ Public Class AdminTests
                    UI.StartProgram()
                    Dim m = LogIn()
                    Modcon.LockScreenPassword = "pw1"
-                   Dim note As String = Nothing, waited As Boolean
+                   Dim note As String = Nothing, waited, stayed As Boolean
                    UI.OnDialog(Sub(f)
                                    Dim l = DirectCast(f, LockScreen)
                                    For i = 1 To 6
@@ -165,11 +165,15 @@ Public Class AdminTests
                                        l.GetType().GetMethod("Timer1_Tick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(l, {Nothing, EventArgs.Empty})
                                    Next
                                    waited = l.LockPasswordButton.Enabled And Modcon.TryUnLockLockScreenNum = 5
+                                   l.Close()
+                                   stayed = l.Visible
+                                   l.LockPasswordTextBox.Text = "pw1"
+                                   l.LockPasswordButton.PerformClick()
                                End Sub)
                    m.LockScreenToolStripMenuItem.PerformClick()
                    Assert.Equal("你还可以尝试0次。", Right(UI.Seen(5), 9))
                    Assert.Equal("尝试解锁失败，请稍侯再试。还剩下 60 秒.False", note)
-                   Assert.True(waited)
+                   Assert.True(waited And stayed)
                    Modcon.LockScreenPassword = ""
                    Pump()
                    Dim hidden As Boolean
