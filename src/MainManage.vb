@@ -438,6 +438,10 @@ Public Class MainManage
         Dim selectedTabForeBrush As New SolidBrush(Color.Black)
         g.DrawRectangle(selectedTabpen, Me.tabArea)
         g.DrawString(CType(sender, TabControl).TabPages(e.Index).Text, selectedTabFont, selectedTabForeBrush, Me.tabTextArea, sf)
+        selectedTabForeBrush.Dispose()
+        selectedTabFont.Dispose()
+        selectedTabpen.Dispose()
+        sf.Dispose()
     End Sub
 
     Private Sub TopMenuStrip_ItemClicked(ByVal sender As Object, ByVal e As System.Windows.Forms.ToolStripItemClickedEventArgs) Handles TopMenuStrip.ItemClicked
@@ -653,13 +657,18 @@ Public Class MainManage
                 strCmd = "restore DATABASE " & SqlName(InStringFormat(DatabaseName)) & " FROM DISK='" & SqlText(bakFileSave) & "' WITH REPLACE;"
                 objSqlCmd.CommandText = strCmd
                 objSqlCmd.ExecuteNonQuery()
-                ' The database is brought back online only after a successful restore. If any
-                ' earlier step throws, control goes to Catch and this step does not run.
+                ' The database is brought back online here after a successful restore. If any
+                ' earlier step throws, Catch tries to bring it back online before rethrowing.
                 strCmd = "ALTER DATABASE " & SqlName(InStringFormat(DatabaseName)) & " SET ONLINE WITH ROLLBACK IMMEDIATE"
                 objSqlCmd.CommandText = strCmd
                 objSqlCmd.ExecuteNonQuery()
                 blnRet = True
             Catch ex As Exception
+                Try
+                    objSqlCmd.CommandText = " use master ALTER DATABASE " & SqlName(InStringFormat(DatabaseName)) & " SET ONLINE"
+                    objSqlCmd.ExecuteNonQuery()
+                Catch
+                End Try
                 Throw New Exception("Error In ExecuteTransaction!!!(DataBaseClose)" & vbNewLine & _
                                 "Source:" & ex.Source.ToString & " " & _
                                 "Message:" & ex.Message.ToString)
