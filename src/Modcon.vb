@@ -6,6 +6,8 @@ Imports System.Management
 Imports System.Web
 
 Module Modcon
+    Public DatabaseName As String = "ZalmeLia"
+    Public DatabasePassword As String = ""
     ''' <summary>
     ''' These strings are built once, when the module is first used. Assigning DatabaseName or
     ''' DatabasePassword later does not rebuild them, so a new value has to be written into the
@@ -39,9 +41,7 @@ Module Modcon
     Public RegisterCode As String = ""   '用户注册序列号
     '连接数据库,是否是多用户自动方式
     Public DatabaseAddress As String = "127.0.0.1"
-    Public DatabaseName As String = "ZalmeLia"
     Public DatabaseUser As String = "sa"
-    Public DatabasePassword As String = ""
     Public DatabaseConnect As Boolean = False
     Public IsConfig As Boolean = False
     Public TryRegisterNum As Integer = 5 '尝试注册次数
@@ -331,7 +331,13 @@ Module Modcon
                 ' AutoLockScreenWaitTime is an Integer, so the string from InStringFormat is
                 ' converted on assignment. Text that is not a number throws InvalidCastException
                 ' here, and the settings after it are not loaded.
-                AutoLockScreenWaitTime = InStringFormat(readerGet.Item("ItemValue").ToString)
+                Try
+                    AutoLockScreenWaitTime = InStringFormat(readerGet.Item("ItemValue").ToString)
+                Catch
+                    readerGet.Close()
+                    newClassData.CloseDB()
+                    Throw
+                End Try
             End If
             readerGet.Close()
             GetCommonSQL = "select * From CommonSetting where ItemKey='Unit'"
