@@ -17,6 +17,7 @@ Public Class MoneyCountForm
         Me.InPutMoneyTextBox.Focus()
         ' Lets Esc close the form, as the hint label says.
         Me.CancelButton = CloseButton
+        Me.KeyPreview = True
         Me.Text = "金额结算(找零)-" & Modcon.CompanyName & "-" & SoftInfo
         Me.InPutMoneyTextBox.Focus()
 
