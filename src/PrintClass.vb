@@ -65,6 +65,17 @@ Namespace Global.Microsoft.Samples.WinForms.VB.PrintingExample5
 
         End Sub 'OnBeginPrint
 
+        Protected Overrides Sub OnEndPrint(ByVal ev As PrintEventArgs)
+
+            MyBase.OnEndPrint(ev)
+
+            If printFont IsNot Nothing Then
+                printFont.Dispose()
+                printFont = Nothing
+            End If
+
+        End Sub 'OnEndPrint
+
         ' Print one page of the stream by sending the appropriate text and settings to the
         ' PrintPageEventArgs object passed into this method.
         Protected Overrides Sub OnPrintPage(ByVal ev As PrintPageEventArgs)
@@ -92,7 +103,7 @@ Namespace Global.Microsoft.Samples.WinForms.VB.PrintingExample5
             End While
 
             ' If more lines exist, print another page.
-            If line IsNot Nothing Then
+            If line IsNot Nothing AndAlso Not streamToPrint.EndOfStream Then
                 ev.HasMorePages = True
             Else
                 ev.HasMorePages = False
