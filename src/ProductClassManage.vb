@@ -264,6 +264,7 @@ Public Class ProductClassManage
             ' Choosing another class turns submit off, so a pending Add or Edit has to be started
             ' again for the new selection.
             ClassSubmitButton.Enabled = False
+            obj.CloseDB()
         End If
     End Sub
 
