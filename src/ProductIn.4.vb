@@ -150,6 +150,8 @@ Partial Public Class ProductIn
                 ' 11.25.
                 Price = Price * InNumFormat(Me.PriceMultiplierTextBox.Text)
             Else
+                Reader.Close()
+                MyData.CloseDB()
                 MsgBox("该商品不存在！")
                 Exit Sub
             End If
