@@ -148,7 +148,7 @@ Partial Public Class ProductIn
             End If
             sql = "insert into ProductInList (CreatorID,SupplierID,RecordTime,MyDescribe,MakeUpLevel,MakeUpLevelDepth,IsValid,StoreType) values(" & InNumFormat(CreatorID) & "," & InNumFormat(SupplierID) & "," & NowTime & ",'" & InStringFormat(ListDescribeComboBox.Text) & "'," & MakeUpLevel & ",0,1," & StoreTypeNum & ") "
             obj.ExecuteCommand(sql)
-            sql = "select top 1 ID from ProductInList order by ID desc"
+            sql = "select @@IDENTITY as ID"
             dr = obj.GetDataReader(sql)
             If dr.Read() Then
                 PLID = "I-" & Now.ToString("yyyy") & "-" & PLIDStringFormat(dr("ID"), 8)
@@ -170,7 +170,7 @@ Partial Public Class ProductIn
                 End If
                 sql = "insert into ProductOutList (CreatorID,SellerID,RecordTime,MakeUpLevel,MakeUpLevelDepth,IsValid,StoreType) values(" & InNumFormat(CreatorID) & "," & DefaultSellerId & "," & NowTime & "," & MakeUpLevel & ",0,9," & StoreTypeNum & ") "
                 obj.ExecuteCommand(sql)
-                sql = "select top 1 ID from ProductOutList order by ID desc"
+                sql = "select @@IDENTITY as ID"
                 dr = obj.GetDataReader(sql)
                 If dr.Read() Then
                     ListIdOut = InNumFormat(dr("ID").ToString)
@@ -276,7 +276,7 @@ Partial Public Class ProductIn
             End If
             sql = "insert into ProductInListDraft (CreatorID,SupplierID,RecordTime,MyDescribe,MakeUpLevel,MakeUpLevelDepth,StoreType) values(" & InNumFormat(CreatorID) & "," & InNumFormat(SupplierID) & "," & NowTime & ",'" & InStringFormat(ListDescribeComboBox.Text) & "'," & MakeUpLevel & ",0," & StoreTypeNum & ") "
             obj.ExecuteCommand(sql)
-            sql = "select top 1 ID from ProductInListDraft order by ID desc"
+            sql = "select @@IDENTITY as ID"
             dr = obj.GetDataReader(sql)
             If dr.Read() Then
                 PLIDDraft = "(D)I-" & Now.ToString("yyyy") & "-" & PLIDStringFormat(dr("ID"), 8)

@@ -2,7 +2,8 @@
 ' program sends into SQLite's. Quoted text is left as it is; in the rest, "#date#" becomes a
 ' quoted ISO date (the form Now() stores), "&" and a "+" next to quoted text join strings
 ' ("||"), Now() is the local time, Left(s,n) is substr(s,1,n), "select top n" ends in
-' "limit n", and Access's "int identity(1,1) primary key" is SQLite's autoincrement key.
+' "limit n", Access's "int identity(1,1) primary key" is SQLite's autoincrement key, and
+' @@IDENTITY is the key that the connection's last insert gave.
 Imports System.Text.RegularExpressions
 
 Namespace Global.System.Data.OleDb
@@ -17,6 +18,7 @@ Namespace Global.System.Data.OleDb
                 Part = Regex.Replace(Part, "#([^#]*)#", Function(M) "'" & Date.Parse(M.Groups(1).Value, Globalization.CultureInfo.InvariantCulture).ToString("yyyy-MM-dd HH:mm:ss") & "'")
                 Part = Part.Replace("&", "||")
                 Part = Regex.Replace(Part, "\bnow\s*\(\s*\)", "(datetime('now','localtime'))", RegexOptions.IgnoreCase)
+                Part = Regex.Replace(Part, "@@identity\b", "last_insert_rowid()", RegexOptions.IgnoreCase)
                 Part = Regex.Replace(Part, "\bint\s+identity\s*\(\s*1\s*,\s*1\s*\)\s*primary\s+key", "integer primary key autoincrement", RegexOptions.IgnoreCase)
                 If I > 0 Then Part = Regex.Replace(Part, "^(\s*)\+", "$1||")
                 If I < Parts.Length - 1 Then Part = Regex.Replace(Part, "\+(\s*)$", "||$1")
