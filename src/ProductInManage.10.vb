@@ -59,7 +59,7 @@ Partial Public Class ProductInManage
 
         '表头文字
         '取库单备注
-        ListAccessDescribe = ModFunction.InStringFormat(ProductInDataGridView.CurrentRow.Cells("库单备注").Value.ToString)
+        ListAccessDescribe = If(ProductInDataGridView.CurrentRow Is Nothing, "", ModFunction.InStringFormat(ProductInDataGridView.CurrentRow.Cells("库单备注").Value.ToString))
 
         TheHead = "单号：" & PLID & "  打印时间：" & (Now.ToString("yyyy-MM-dd HH:mm:ss")) & vbLf
         TheHead = TheHead & "供应商：________ 联系人：_____ 客户电话：________ 地址：_____________________ " & vbLf
@@ -286,7 +286,7 @@ Partial Public Class ProductInManage
 
         '表头文字
         '取库单备注
-        ListAccessDescribe = ModFunction.InStringFormat(ProductInDataGridView.CurrentRow.Cells("库单备注").Value.ToString)
+        ListAccessDescribe = If(ProductInDataGridView.CurrentRow Is Nothing, "", ModFunction.InStringFormat(ProductInDataGridView.CurrentRow.Cells("库单备注").Value.ToString))
 
         TheHead = "单号" & PLID & " 操作" & CreatorName & vbLf
         TheHead = TheHead & "时间" & (Now.ToString("yyyyMMdd HH:mm:ss")) & " 项目" & SupplierValue & vbLf
