@@ -26,8 +26,8 @@ Partial Public Class ProductInManage
                 Dim ts As TimeSpan = FromTime.Subtract(ToTime)
                 Dim Daynum As Integer
                 ' Days truncates toward zero and is negative when picker 2 is earlier than picker
-                ' 1.
-                Daynum = ts.Days
+                ' 1, so its absolute value is taken.
+                Daynum = Math.Abs(ts.Days)
                 Dim UnitDay As Integer
                 UnitDay = InStringFormat(Daynum.ToString)
                 ' A same-day range counts as one day, so the per-day averages never divide by
@@ -67,7 +67,9 @@ Partial Public Class ProductInManage
                             ' The weighted average price must be computed before 入库数量 is
                             ' overwritten below, because it needs both original quantities.
                             ' Example: 10 at 5 and 30 at 6 gives (50 + 180) / 40 = 5.75.
-                            Me.ProductInDataGridView.Rows(i).Cells("入库价").Value = ((InNumFormat(Me.ProductInDataGridView.Rows(i).Cells("入库数量").Value) * InNumFormat(Me.ProductInDataGridView.Rows(i).Cells("入库价").Value)) + (InNumFormat(Me.ProductInDataGridView.Rows(n).Cells("入库数量").Value) * InNumFormat(Me.ProductInDataGridView.Rows(n).Cells("入库价").Value))) / (InNumFormat(Me.ProductInDataGridView.Rows(i).Cells("入库数量").Value) + InNumFormat(Me.ProductInDataGridView.Rows(n).Cells("入库数量").Value))
+                            If InNumFormat(Me.ProductInDataGridView.Rows(i).Cells("入库数量").Value) + InNumFormat(Me.ProductInDataGridView.Rows(n).Cells("入库数量").Value) <> 0 Then
+                                Me.ProductInDataGridView.Rows(i).Cells("入库价").Value = ((InNumFormat(Me.ProductInDataGridView.Rows(i).Cells("入库数量").Value) * InNumFormat(Me.ProductInDataGridView.Rows(i).Cells("入库价").Value)) + (InNumFormat(Me.ProductInDataGridView.Rows(n).Cells("入库数量").Value) * InNumFormat(Me.ProductInDataGridView.Rows(n).Cells("入库价").Value))) / (InNumFormat(Me.ProductInDataGridView.Rows(i).Cells("入库数量").Value) + InNumFormat(Me.ProductInDataGridView.Rows(n).Cells("入库数量").Value))
+                            End If
                             Me.ProductInDataGridView.Rows(i).Cells("入库数量").Value = Me.ProductInDataGridView.Rows(i).Cells("入库数量").Value + Me.ProductInDataGridView.Rows(n).Cells("入库数量").Value
                             ' The row is removed only after every read from it, and the next row
                             ' then shifts down into index n. It is deleted from the bound view, as
@@ -136,7 +138,7 @@ Partial Public Class ProductInManage
                 Dim FromTime As DateTime = Convert.ToDateTime(Me.ByDateTimePicker2.Value.ToString("yyyy-MM-dd 00:00:00"))
                 Dim ts As TimeSpan = FromTime.Subtract(ToTime)
                 Dim Daynum As Integer
-                Daynum = ts.Days
+                Daynum = Math.Abs(ts.Days)
                 Dim UnitDay As Integer
                 UnitDay = InStringFormat(Daynum.ToString)
                 If UnitDay = 0 Then
@@ -164,7 +166,9 @@ Partial Public Class ProductInManage
                     For i = 0 To n - 1
                         If Me.ProductInDataGridView.Rows(n).Cells("类别ID").Value.ToString = Me.ProductInDataGridView.Rows(i).Cells("类别ID").Value.ToString Then
                             Me.ProductInDataGridView.Rows(i).Cells("小计").Value = Me.ProductInDataGridView.Rows(i).Cells("小计").Value + Me.ProductInDataGridView.Rows(n).Cells("小计").Value
-                            Me.ProductInDataGridView.Rows(i).Cells("入库价").Value = ((InNumFormat(Me.ProductInDataGridView.Rows(i).Cells("入库数量").Value) * InNumFormat(Me.ProductInDataGridView.Rows(i).Cells("入库价").Value)) + (InNumFormat(Me.ProductInDataGridView.Rows(n).Cells("入库数量").Value) * InNumFormat(Me.ProductInDataGridView.Rows(n).Cells("入库价").Value))) / (InNumFormat(Me.ProductInDataGridView.Rows(i).Cells("入库数量").Value) + InNumFormat(Me.ProductInDataGridView.Rows(n).Cells("入库数量").Value))
+                            If InNumFormat(Me.ProductInDataGridView.Rows(i).Cells("入库数量").Value) + InNumFormat(Me.ProductInDataGridView.Rows(n).Cells("入库数量").Value) <> 0 Then
+                                Me.ProductInDataGridView.Rows(i).Cells("入库价").Value = ((InNumFormat(Me.ProductInDataGridView.Rows(i).Cells("入库数量").Value) * InNumFormat(Me.ProductInDataGridView.Rows(i).Cells("入库价").Value)) + (InNumFormat(Me.ProductInDataGridView.Rows(n).Cells("入库数量").Value) * InNumFormat(Me.ProductInDataGridView.Rows(n).Cells("入库价").Value))) / (InNumFormat(Me.ProductInDataGridView.Rows(i).Cells("入库数量").Value) + InNumFormat(Me.ProductInDataGridView.Rows(n).Cells("入库数量").Value))
+                            End If
                             Me.ProductInDataGridView.Rows(i).Cells("入库数量").Value = Me.ProductInDataGridView.Rows(i).Cells("入库数量").Value + Me.ProductInDataGridView.Rows(n).Cells("入库数量").Value
                             Me.ProductInDataGridView.Rows(n).DataBoundItem.Delete()
                             NowRowNum = NowRowNum - 1
@@ -232,7 +236,7 @@ Partial Public Class ProductInManage
                 Dim FromTime As DateTime = Convert.ToDateTime(Me.ByDateTimePicker2.Value.ToString("yyyy-MM-dd 00:00:00"))
                 Dim ts As TimeSpan = FromTime.Subtract(ToTime)
                 Dim Daynum As Integer
-                Daynum = ts.Days
+                Daynum = Math.Abs(ts.Days)
                 Dim UnitDay As Integer
                 UnitDay = InStringFormat(Daynum.ToString)
                 If UnitDay = 0 Then
@@ -258,7 +262,9 @@ Partial Public Class ProductInManage
                     For i = 0 To n - 1
                         If Me.ProductInDataGridView.Rows(n).Cells("操作员ID").Value.ToString = Me.ProductInDataGridView.Rows(i).Cells("操作员ID").Value.ToString Then
                             Me.ProductInDataGridView.Rows(i).Cells("小计").Value = Me.ProductInDataGridView.Rows(i).Cells("小计").Value + Me.ProductInDataGridView.Rows(n).Cells("小计").Value
-                            Me.ProductInDataGridView.Rows(i).Cells("入库价").Value = ((InNumFormat(Me.ProductInDataGridView.Rows(i).Cells("入库数量").Value) * InNumFormat(Me.ProductInDataGridView.Rows(i).Cells("入库价").Value)) + (InNumFormat(Me.ProductInDataGridView.Rows(n).Cells("入库数量").Value) * InNumFormat(Me.ProductInDataGridView.Rows(n).Cells("入库价").Value))) / (InNumFormat(Me.ProductInDataGridView.Rows(i).Cells("入库数量").Value) + InNumFormat(Me.ProductInDataGridView.Rows(n).Cells("入库数量").Value))
+                            If InNumFormat(Me.ProductInDataGridView.Rows(i).Cells("入库数量").Value) + InNumFormat(Me.ProductInDataGridView.Rows(n).Cells("入库数量").Value) <> 0 Then
+                                Me.ProductInDataGridView.Rows(i).Cells("入库价").Value = ((InNumFormat(Me.ProductInDataGridView.Rows(i).Cells("入库数量").Value) * InNumFormat(Me.ProductInDataGridView.Rows(i).Cells("入库价").Value)) + (InNumFormat(Me.ProductInDataGridView.Rows(n).Cells("入库数量").Value) * InNumFormat(Me.ProductInDataGridView.Rows(n).Cells("入库价").Value))) / (InNumFormat(Me.ProductInDataGridView.Rows(i).Cells("入库数量").Value) + InNumFormat(Me.ProductInDataGridView.Rows(n).Cells("入库数量").Value))
+                            End If
                             Me.ProductInDataGridView.Rows(i).Cells("入库数量").Value = Me.ProductInDataGridView.Rows(i).Cells("入库数量").Value + Me.ProductInDataGridView.Rows(n).Cells("入库数量").Value
                             Me.ProductInDataGridView.Rows(n).DataBoundItem.Delete()
                             NowRowNum = NowRowNum - 1
