@@ -98,9 +98,10 @@ Partial Public Class ProductInManage
             Dim myData As New ClassData
             Dim OperatorID As Integer = 0
 
-            ' With no selection the ID stays 0, and 0 is still written to every listed receipt.
+            ' With no selection nothing is written to the database.
             If CreatorComboBox.SelectedIndex = -1 Then
-                OperatorID = 0
+                MsgBox("请先选择操作员！")
+                Exit Sub
             Else
                 ' An entry that is not an item also leaves the ID at 0.
                 Dim temp2 As item = TryCast(CreatorComboBox.Items.Item(CreatorComboBox.SelectedIndex), item)
@@ -214,7 +215,8 @@ Partial Public Class ProductInManage
 
             ' OperatorID here holds the selected supplier's value.
             If SupplierComboBox.SelectedIndex = -1 Then
-                OperatorID = 0
+                MsgBox("请先选择供应商！")
+                Exit Sub
             Else
                 Dim temp2 As item = TryCast(SupplierComboBox.Items.Item(SupplierComboBox.SelectedIndex), item)
                 If Not temp2 Is Nothing Then

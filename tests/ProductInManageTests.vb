@@ -301,8 +301,10 @@ Public Class ProductInManageTests
                    Assert.Equal("成功更新数据库里的  2 张入库单！可刷新显示新状态。", UI.Seen.Last)
                    f.ShowButton.PerformClick()
                    Assert.Equal({"乙商", "乙商", "乙商"}, Rows(f, "供应商"))
+                   Dim creators = Scalar("select min(CreatorID) & ',' & max(CreatorID) from ProductInList")
                    f.RefreshCreatorButton.PerformClick()
-                   Assert.Equal("0,0", Scalar("select min(CreatorID) & ',' & max(CreatorID) from ProductInList"))
+                   Assert.Equal("请先选择操作员！", UI.Seen.Last)
+                   Assert.Equal(creators, Scalar("select min(CreatorID) & ',' & max(CreatorID) from ProductInList"))
                End Sub)
     End Sub
 
