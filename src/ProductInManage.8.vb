@@ -215,6 +215,12 @@ Partial Public Class ProductInManage
                     LastSum += InNumFormat(ProductInDataGridView.Rows(i).Cells("入库数量").Value.ToString())
                     LastSubTotal += InNumFormat(ProductInDataGridView.Rows(i).Cells("入库价").Value.ToString()) * InNumFormat(ProductInDataGridView.Rows(i).Cells("入库数量").Value.ToString())
                 Next
+                If LastSum = 0 Then
+                    LastSum = 0.01
+                End If
+                If LastSubTotal = 0 Then
+                    LastSubTotal = 0.01
+                End If
                 '判断比对，相同库单号的后项累加入前项，删除组件，行数相应减1，删除的次数也应相应加1（总共原有总行数-1次）
                 '  循环开始时应把相同单号的后项累加入前项（主要是要考虑到多次重组，所以要把回转回来的项累加入实际的原产品）
                 For i As Integer = 1 To ProductInDataGridView.Rows.Count - 1   '每次从第二行开始向上一行比较
