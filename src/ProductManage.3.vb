@@ -145,7 +145,7 @@ Partial Public Class ProductManage
             Else
                 Dim mstream As New MemoryStream
                 ProductPictureBox.Image.Save(mstream, ProductPictureBox.Image.RawFormat)
-                Dim arrImage As Byte() = mstream.GetBuffer()
+                Dim arrImage As Byte() = mstream.ToArray()
                 mstream.Close()
                 mstream = Nothing
 
