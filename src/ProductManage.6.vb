@@ -75,8 +75,8 @@ Partial Public Class ProductManage
             startrowint = startrowint + 1
             colint = 0
             For colint = 0 To rowint - 1
-                ' Pictures are pasted only when the picture column was found at an index above 0.
-                If unipicint > 0 And unipicint = colint Then
+                ' Pictures are pasted only when the picture column was found.
+                If unipicint >= 0 And unipicint = colint Then
                     Try
                         ' The cell value must be image bytes; any failure to cast or decode writes
                         ' "无图片" instead.
@@ -84,7 +84,7 @@ Partial Public Class ProductManage
                         '将DataGridView中的行转化为图片并保存到剪贴板中
                         Clipboard.Clear()
                         Clipboard.SetDataObject(picBitmap, True)
-                        Clipboard.SetImage(Image.FromStream(New MemoryStream(CType(ProductDataGridView.Rows(pictclipInt).Cells(colint).Value, Byte()))))
+                        Clipboard.SetImage(picBitmap)
                         '从剪贴板上读取图片
                         cellRange = MyExcelSheet.Range(ExcelApp.Cells(startrowint, colint + 1), ExcelApp.Cells(startrowint, colint + 1))
                         cellRange.Clear() '清空单元格
@@ -98,6 +98,9 @@ Partial Public Class ProductManage
 
                     Catch ex As Exception
                         ExcelApp.Cells(startrowint, colint + 1) = "无图片"
+                    Finally
+                        If picBitmap IsNot Nothing Then picBitmap.Dispose()
+                        picBitmap = Nothing
                     End Try
                 Else
                     ExcelApp.Cells(startrowint, colint + 1) = ProductDataGridView.Rows(pictclipInt).Cells(colint).Value.ToString
