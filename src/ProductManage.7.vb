@@ -238,7 +238,9 @@ Partial Public Class ProductManage
         ProductPictureOpenFileDialog.FileName = ""
         ProductPictureOpenFileDialog.RestoreDirectory = True
         If ProductPictureOpenFileDialog.ShowDialog() = DialogResult.OK Then
-            ProductPictureBox.Image = Image.FromFile(ProductPictureOpenFileDialog.FileName)
+            Dim oldImage As Image = ProductPictureBox.Image
+            ProductPictureBox.Image = Image.FromStream(New System.IO.MemoryStream(System.IO.File.ReadAllBytes(ProductPictureOpenFileDialog.FileName)))
+            If oldImage IsNot Nothing Then oldImage.Dispose()
         End If
 
     End Sub
