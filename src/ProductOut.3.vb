@@ -104,6 +104,7 @@ Partial Public Class ProductOut
             Dim de As DataSet
             de = MyData.GetDateSet(StrSql, "Product")
             ProductDataGridView.DataSource = de.Tables("Product").DefaultView
+            MyData.CloseDB()
         End If
     End Sub
 	
@@ -140,6 +141,7 @@ Partial Public Class ProductOut
             Dim dd As DataSet
             dd = MyData.GetDateSet(StrSql, "Product")
             ProductDataGridView.DataSource = dd.Tables("Product").DefaultView
+            MyData.CloseDB()
         End If
     End Sub
 	
