@@ -90,6 +90,7 @@ Partial Public Class ProductOut
         ' match the names read from this reader; a mismatch fails at read time.
         Dim MySQL As String = " select A.ID as 商品ID,A.Barcode as 条形码,A.MyName as 商品名称,B.ClassName as 类别,A.Brand as 品牌,A.Model as 型号,A.Standard as 规格,A.PackageNum as 包装数,A.Unit as 单位,A.StoreNum as 库存" & strStoreNum & strStoreNumAdd & ",A.PriceIn as 入库价,A.PriceOut as 出库价" & strPriceOut & ",A.MyDescribe as 商品描述,A.RecordTime as 录入时间 from ProductMain A,ProductClass B where A.ClassID=B.ClassID And A.Barcode = '" & InStringFormat(ByBarcodeTextBox.Text.Trim) & "'"
         If MyClassData.OpenDB Then
+            Try
             MyOleDbDataReader = MyClassData.GetDataReader(MySQL)
 
             If MyOleDbDataReader.Read Then
@@ -134,12 +135,14 @@ Partial Public Class ProductOut
                 '========================================
             Else
                 MsgBox("该商品不存在！")
-                MyOleDbDataReader.Close()
-                MyClassData.CloseDB()
                 Exit Sub
             End If
-            MyOleDbDataReader.Close()
-            MyClassData.CloseDB()
+            Finally
+                If MyOleDbDataReader IsNot Nothing Then MyOleDbDataReader.Close()
+                MyClassData.CloseDB()
+            End Try
+        Else
+            Exit Sub
         End If
 
 
