@@ -144,13 +144,14 @@ Partial Public Class ProductOut
             r = ProductOutDataGridView.Rows.Count
             If r <= 0 Then
                 MsgBox("当前没有出库的商品！")
+                obj.CloseDB()
                 Return False
             Else
                 RecordTime = "Now()"
                 If SoftVersion = True Then RecordTime = "convert(varchar(100),getdate(),120)" Else RecordTime = "Now()"
                 Sql = "insert into ProductOutList (CreatorID,SellerID,RecordTime,MyDescribe,MakeUpLevel,MakeUpLevelDepth,IsValid,StoreType) values(" & InNumFormat(CreatorID) & "," & InNumFormat(SellerID) & "," & RecordTime & ",'" & InStringFormat(ListDescribeComboBox.Text) & "'," & MakeUpLevel & ",0,1," & StoreType & ") "
                 obj.ExecuteCommand(Sql)
-                Sql = "select top 1 ID from ProductOutList order by ID desc"
+                Sql = "select @@IDENTITY as ID"
                 Dim rdr As OleDbDataReader
                 rdr = obj.GetDataReader(Sql)
                 If rdr.Read Then
@@ -171,7 +172,7 @@ Partial Public Class ProductOut
                     '开启组成需要增加一个背后的入库单号
                     Sql = "insert into ProductInList (CreatorID,SupplierID,RecordTime,MakeUpLevel,MakeUpLevelDepth,IsValid,StoreType) values(" & InNumFormat(CreatorID) & "," & DefaultSupplierId & "," & RecordTime & "," & MakeUpLevel & ",0,9," & StoreType & ") "
                     obj.ExecuteCommand(Sql)
-                    Sql = "select top 1 ID from ProductInList order by ID desc"
+                    Sql = "select @@IDENTITY as ID"
                     rdr = obj.GetDataReader(Sql)
                     If rdr.Read Then
                         ProductInListID = InNumFormat(rdr.Item("ID").ToString)
