@@ -61,6 +61,7 @@ Partial Public Class ProductOut
             Dim row As Integer = ProductOutDataGridView.Rows.Count
             '保存出库单
             If row <= 0 Then
+                data.CloseDB()
                 Exit Function
             End If
             '保存出库单到出库单列表
@@ -76,7 +77,7 @@ Partial Public Class ProductOut
             data.ExecuteCommand(sqlstring)
             '获取上面的出库单列表ID作为出库产品的出库单编号
             Dim InListID As Integer
-            sqlstring = "select top 1 ID from ProductOutListDraft order by ID desc"
+            sqlstring = "select @@IDENTITY as ID"
             Dim reader As OleDbDataReader = data.GetDataReader(sqlstring)
             If reader.Read Then
                 PLIDDraft = "(D)O-" + Now.ToString("yyyy") + "-" + PLIDStringFormat(reader.Item("ID"), 8)
