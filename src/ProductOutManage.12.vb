@@ -75,10 +75,10 @@ Partial Public Class ProductOutManage
 
         str1 = "" & vbLf & Modcon.CompanyName & "出库单" & vbLf
 
-        ' Reads the remark from the grid's current row, so the grid must have a current row here.
+        ' Reads the remark from the grid's current row, or leaves it blank when there is none.
         str1 = str1 & "单号：" & PLID & _
             "  打印时间：" & Now.ToString("yyyy-MM-dd HH:mm:ss") & _
-        "  本单备注：" & ProductOutDataGridView.CurrentRow.Cells("库单备注").Value.ToString() & vbLf
+        "  本单备注：" & If(ProductOutDataGridView.CurrentRow Is Nothing, "", ProductOutDataGridView.CurrentRow.Cells("库单备注").Value.ToString()) & vbLf
 
         str1 = str1 & "客户：_____ 联系人：_____ 客户电话：_____ 地址：__________" & vbLf
 
@@ -104,7 +104,7 @@ Partial Public Class ProductOutManage
 
                         str1 = str1 & "单号：" & PLID & _
                             "  打印时间：" & Now.ToString("yyyy-MM-dd HH:mm:ss") & _
-                        "  本单备注：" & ProductOutDataGridView.CurrentRow.Cells("库单备注").Value.ToString() & vbLf
+                        "  本单备注：" & If(ProductOutDataGridView.CurrentRow Is Nothing, "", ProductOutDataGridView.CurrentRow.Cells("库单备注").Value.ToString()) & vbLf
 
                         str1 = str1 & "客户：" & datareader("MyName").ToString & " 联系人：" & datareader("ContactName").ToString & _
                             " 客户电话：" & datareader("Telephone").ToString & " 地址：" & _
