@@ -20,14 +20,14 @@ Partial Public Class ProductOutManage
         ' after the dialog closes.
         IsListAccessDescribe = False
 
-        My.Forms.ListAccessDescribe.ShowDialog()
-
         ' A totalling run sets every row's 出库单号 to 0, so once rows have been merged the note can
         ' no longer be edited and nothing is written.
         If InNumFormat(ProductOutDataGridView.CurrentRow.Cells("出库单号").Value.ToString) = 0 Then
             MsgBox("库单已无效，无法辑编！")
             Exit Sub
         End If
+
+        My.Forms.ListAccessDescribe.ShowDialog()
 
         Dim Kill As ClassData
         If IsListAccessDescribe = True Then
