@@ -22,7 +22,7 @@ Partial Public Class ProductOutManage
             ' the start gives 7 days.
             Dim StartDate As DateTime = Convert.ToDateTime(ByDateTimePicker1.Value.ToString("yyyy-MM-dd 00:00:00"))
             Dim EndDate As DateTime = Convert.ToDateTime(ByDateTimePicker2.Value.ToString("yyyy-MM-dd 00:00:00"))
-            Dim TimeSpanDay As TimeSpan = EndDate.Subtract(StartDate)
+            Dim TimeSpanDay As TimeSpan = EndDate.Subtract(StartDate).Duration()
 
             Dim timeInt As Integer = ModFunction.InStringFormat(TimeSpanDay.Days.ToString())
             ' A same-day range gives 0 days. It counts as 1 so the per-day averages below never
@@ -139,7 +139,7 @@ Partial Public Class ProductOutManage
         If Me.ProductOutDataGridView.Rows.Count > 0 Then
             Dim StartDate As DateTime = Convert.ToDateTime(ByDateTimePicker1.Value.ToString("yyyy-MM-dd 00:00:00"))
             Dim EndDate As DateTime = Convert.ToDateTime(ByDateTimePicker2.Value.ToString("yyyy-MM-dd 00:00:00"))
-            Dim TimeSpanDay As TimeSpan = EndDate.Subtract(StartDate)
+            Dim TimeSpanDay As TimeSpan = EndDate.Subtract(StartDate).Duration()
 
             ' As in the operator pass, a zero-day range counts as 1 day.
             Dim timeInt As Integer = ModFunction.InStringFormat(TimeSpanDay.Days.ToString())
