@@ -268,6 +268,7 @@ Public Class SellerClassManage
             ' Selecting a node ends any pending Add or Edit, so the user must press the button
             ' again.
             ClassSubmitButton.Enabled = False
+            myobj.CloseDB()
         End If
     End Sub
 
