@@ -60,6 +60,7 @@ Public Class SellerManage
             myds = myConnection.GetDateSet("select A.ID as 代理商ID,A.MyName as 名称,A.MyPassWord as 用户密码,B.ClassName as 类别,A.UserLevel as 等级,A.ContactName as 联系人,A.SearchWord as 搜索关键字,A.Telephone as 电话,A.Area as 区域,A.Address as 地址,A.MyDescribe as 其它 from SellerMain A,SellerClass B Where A.ClassID=B.ClassID And A.ClassID=" & Val(ClassTreeView.SelectedNode.Tag), "Seller")
             SellerDataGridView.DataSource = myds.Tables("Seller").DefaultView
             If RoleCheck(UserLevel, "UserPassWord") = False Then SellerDataGridView.Columns.Item("用户密码").Visible = False
+            myConnection.CloseDB()
         End If
     End Sub
 
@@ -166,7 +167,7 @@ Public Class SellerManage
             MyDataReader = obj.GetDataReader(Sql)
             If MyDataReader.Read Then
                 IDTextBox.Text = MyDataReader.Item("ID").ToString
-                ClassComboBox.Text = MyDataReader.Item("ClassID").ToString
+                ClassComboBox.Text = SellerDataGridView.CurrentRow.Cells("类别").Value.ToString
                 NameTextBox.Text = MyDataReader.Item("MyName").ToString
                 PasswordTextBox.Text = MyDataReader.Item("MyPassword").ToString
                 LevelTextBox.Text = MyDataReader.Item("UserLevel").ToString
@@ -228,6 +229,7 @@ Public Class SellerManage
             myds = myConnection.GetDateSet("select A.ID as 代理商ID,A.MyName as 名称,A.MyPassWord as 用户密码,B.ClassName as 类别,A.UserLevel as 等级,A.ContactName as 联系人,A.SearchWord as 搜索关键字,A.Telephone as 电话,A.Area as 区域,A.Address as 地址,A.MyDescribe as 其它 from SellerMain A,SellerClass B Where A.ClassID=B.ClassID ", "Seller")
             SellerDataGridView.DataSource = myds.Tables("Seller").DefaultView
             If RoleCheck(UserLevel, "UserPassWord") = False Then SellerDataGridView.Columns.Item("用户密码").Visible = False
+            myConnection.CloseDB()
         End If
     End Sub
 
@@ -239,6 +241,7 @@ Public Class SellerManage
             myds = myConnection.GetDateSet("select distinct A.ID as 代理商ID,A.MyName as 名称,A.MyPassWord as 用户密码,B.ClassName as 类别,A.UserLevel as 等级,A.ContactName as 联系人,A.SearchWord as 搜索关键字,A.Telephone as 电话,A.Area as 区域,A.Address as 地址,A.MyDescribe as 其它 from SellerMain A left join SellerClass B On A.ClassID=B.ClassID ", "Seller")
             SellerDataGridView.DataSource = myds.Tables("Seller").DefaultView
             If RoleCheck(UserLevel, "UserPassWord") = False Then SellerDataGridView.Columns.Item("用户密码").Visible = False
+            myConnection.CloseDB()
         End If
     End Sub
 
@@ -394,8 +397,7 @@ Public Class SellerManage
             If myConnection.OpenDB() = True Then
                 For i = 0 To SellerDataGridView.Rows.Count - 1
                     sql = "update SellerMain set SearchWord='" & ReplaceSpace(Trim(GetPinYin(SellerDataGridView.Rows(i).Cells("名称").Value.ToString)) & " " & Trim(GetPinYin(SellerDataGridView.Rows(i).Cells("联系人").Value.ToString)) & " " & Trim(GetPinYin(SellerDataGridView.Rows(i).Cells("类别").Value.ToString)) & " " & Trim(GetPinYin(SellerDataGridView.Rows(i).Cells("区域").Value.ToString))) & "' where ID=" & InNumFormat(CType(SellerDataGridView.Rows(i).Cells("代理商ID").Value.ToString, Integer)) & ""
-                    myConnection.ExecuteCommand(sql)
-                    If SellerDataGridView.Rows(i).Cells("代理商ID").Value <> 0 Then z = z + 1
+                    If myConnection.ExecuteCommand(sql) AndAlso SellerDataGridView.Rows(i).Cells("代理商ID").Value <> 0 Then z = z + 1
                 Next
                 myConnection.CloseDB()
                 MsgBox("成功更新代理商表里的  " & z & " 条记录！")
