@@ -180,6 +180,7 @@ Public Class StringPrintDocumentSmall
         BodyLeftStringFormat.LineAlignment = StringAlignment.Near
         BodyLeftStringFormat.FormatFlags = StringFormatFlags.LineLimit
         Dim BodyCenterStringFormat As New StringFormat
+        Dim PlainStringFormat As New StringFormat
         BodyCenterStringFormat.LineAlignment = StringAlignment.Near
         BodyCenterStringFormat.Alignment = StringAlignment.Center
         BodyCenterStringFormat.FormatFlags = StringFormatFlags.LineLimit
@@ -193,6 +194,7 @@ Public Class StringPrintDocumentSmall
 
         ' The head uses 12pt. The advance after it is this font's height times StrHeadRow, so a
         ' two-line head needs StrHeadRow = 2 or the next block overlaps it.
+        PrintFont.Dispose()
         PrintFont = New System.Drawing.Font("宋体", 12)
         rect.X = rect.X
 
@@ -204,10 +206,11 @@ Public Class StringPrintDocumentSmall
 
         ev.Graphics.DrawString(InStringFormat(StrHead), PrintFont, DrawBrush, rect, HeadStringFormat)
         RectY = RectY + PrintFont.GetHeight(ev.Graphics) * StrHeadRow
+        PrintFont.Dispose()
         PrintFont = New System.Drawing.Font("宋体", 9)
         ' Drawn at a point, not in a rectangle, so the second head line is neither wrapped nor
         ' clipped to the receipt width.
-        ev.Graphics.DrawString(InStringFormat(StrHead2), PrintFont, Brushes.Black, RectX, RectY, New StringFormat)
+        ev.Graphics.DrawString(InStringFormat(StrHead2), PrintFont, Brushes.Black, RectX, RectY, PlainStringFormat)
         RectY = RectY + PrintFont.GetHeight(ev.Graphics) * StrHeadRow2
         rect.X = RectX
 
@@ -219,7 +222,7 @@ Public Class StringPrintDocumentSmall
         rect.Height = Y_unit
         RigthledtString = ""
         RigthledtString = "[品名]  编码/价格*数量=小计"
-        ev.Graphics.DrawString(RigthledtString, PrintFont, Brushes.Black, RectX, RectY, New StringFormat)
+        ev.Graphics.DrawString(RigthledtString, PrintFont, Brushes.Black, RectX, RectY, PlainStringFormat)
         ' Two steps down: one for the caption and one blank gap before the first item.
         RectY = RectY + Y_unit * 2
         ' Each row takes two lines: the name, then code/price*quantity=subtotal. Every cell read
@@ -250,7 +253,7 @@ Public Class StringPrintDocumentSmall
             Else
             End If
             RigthledtString = StrLeftString
-            ev.Graphics.DrawString(RigthledtString, PrintFont, Brushes.Black, RectX, RectY, New StringFormat)
+            ev.Graphics.DrawString(RigthledtString, PrintFont, Brushes.Black, RectX, RectY, PlainStringFormat)
             RectY = RectY + Y_unit * 1
 
             rect.X = RectX
@@ -309,13 +312,14 @@ Public Class StringPrintDocumentSmall
             End If
             RigthledtString = RigthledtString & "=" & StrLeftString
 
-            ev.Graphics.DrawString(RigthledtString, PrintFont, Brushes.Black, RectX, RectY, New StringFormat)
+            ev.Graphics.DrawString(RigthledtString, PrintFont, Brushes.Black, RectX, RectY, PlainStringFormat)
             RectY = RectY + Y_unit * 1
 
         Next
         RectY = RectY + Y_unit * 1
         rect.X = RectX
 
+        PrintFont.Dispose()
         PrintFont = New System.Drawing.Font("宋体", 9)
         rect.X = rect.X
         rect.Y = RectY
@@ -332,6 +336,7 @@ Public Class StringPrintDocumentSmall
         Else
             rect.X = RectX
 
+            PrintFont.Dispose()
             PrintFont = New System.Drawing.Font("宋体", 9)
 
             rect.X = rect.X
@@ -346,6 +351,13 @@ Public Class StringPrintDocumentSmall
             ev.Graphics.DrawString(InStringFormat(MyDescribe), PrintFont, DrawBrush, rect, HeadStringFormat)
             RectY = RectY + rect.Height = Y_unit * Math.Ceiling(StrLen(MyDescribe) / 25)
         End If
+        MyPen.Dispose()
+        HeadStringFormat.Dispose()
+        SubHeadStringFormat.Dispose()
+        BodyStringFormat.Dispose()
+        BodyLeftStringFormat.Dispose()
+        BodyCenterStringFormat.Dispose()
+        PlainStringFormat.Dispose()
         ev.HasMorePages = False
         If PageGraphics IsNot Nothing Then PageGraphics.DrawImage(PageImage, 0, 0, ev.PageBounds.Width, ev.PageBounds.Height)
     End Sub
