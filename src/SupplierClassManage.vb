@@ -267,6 +267,7 @@ Public Class SupplierClassManage
             ClassDescribeTextBox.Text = tmpClass.Rows(0).Item("ClassDescribe").ToString
             ParentIDTextBox.Text = tmpClass.Rows(0).Item("ParentID").ToString
             ClassSubmitButton.Enabled = False
+            obj.CloseDB()
         End If
     End Sub
     '排序的文本框限定为只能输入数字
