@@ -63,6 +63,7 @@ Public Class SupplierManage
             If RoleCheck(UserLevel, "UserPassWord") = False Then
                 SupplierDataGridView.Columns("用户密码").Visible = False
             End If
+            sql.CloseDB()
         End If
     End Sub
     '填充下拉菜单递归函数
@@ -209,7 +210,7 @@ Public Class SupplierManage
             Exit Sub
         End If
         Dim MysqlCommand As String
-        MysqlCommand = "Delete From SupplierMain where ID=" & InNumFormat(SupplierDataGridView.CurrentRow.Cells(0).Value.ToString()) & " "
+        MysqlCommand = "Delete From SupplierMain where ID=" & InNumFormat(Val(IDTextBox.Text)) & " "
         Dim sql As ClassData = New ClassData()
         If sql.OpenDB = True Then
             If sql.ExecuteCommand(MysqlCommand) = True Then
@@ -252,6 +253,7 @@ Public Class SupplierManage
             If RoleCheck(UserLevel, "UserPassWord") = False Then
                 SupplierDataGridView.Columns("用户密码").Visible = False
             End If
+            sql.CloseDB()
         End If
     End Sub
 
@@ -265,6 +267,7 @@ Public Class SupplierManage
             If RoleCheck(UserLevel, "UserPassWord") = False Then
                 SupplierDataGridView.Columns("用户密码").Visible = False
             End If
+            sql.CloseDB()
         End If
     End Sub
 
@@ -448,8 +451,7 @@ Public Class SupplierManage
             If ClsData.OpenDB = True Then
                 For i = 0 To (SupplierDataGridView.Rows.Count - 1)
                     sql = "update SupplierMain set SearchWord='" & ReplaceSpace(Trim(GetPinYin(SupplierDataGridView.Rows(i).Cells("名称").Value.ToString)) & " " & Trim(GetPinYin(SupplierDataGridView.Rows(i).Cells("联系人").Value.ToString)) & " " & Trim(GetPinYin(SupplierDataGridView.Rows(i).Cells("类别").Value.ToString)) & " " & Trim(GetPinYin(SupplierDataGridView.Rows(i).Cells("区域").Value.ToString))) & "' where ID=" & InNumFormat(CInt(SupplierDataGridView.Rows(i).Cells("供应商ID").Value.ToString)) & ""
-                    ClsData.ExecuteCommand(sql)
-                    If SupplierDataGridView.Rows(i).Cells("供应商ID").Value <> 0 Then
+                    If ClsData.ExecuteCommand(sql) = True And SupplierDataGridView.Rows(i).Cells("供应商ID").Value <> 0 Then
                         count = count + 1
                     End If
 
