@@ -34,6 +34,9 @@ Public Class Test
 
         ' Text wraps at 1000 pixels wide and is clipped past 1000 pixels high.
         G.DrawString(bsqwe, F, Brushes.Black, New RectangleF(10, 10, 1000, 1000), drawFormat)
+        drawFormat.Dispose()
+        F.Dispose()
+        G.Dispose()
 
     End Sub
     Public Function StrLen(ByVal strtxt As String)
@@ -79,5 +82,8 @@ Public Class Test
 
         ' The clip height follows the form's current height.
         G.DrawString(TestStr, F, Brushes.Black, New RectangleF(10, 10, 1000, Me.Height), drawFormat)
+        drawFormat.Dispose()
+        F.Dispose()
+        G.Dispose()
     End Sub
 End Class
