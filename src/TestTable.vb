@@ -20,7 +20,7 @@ Public Class TestTable
     Private Sub Button1_Click(sender As System.Object, e As System.EventArgs) Handles Button1.Click
 
         Dim manager As String = "create   table  Manager(id  int identity(1,1) primary key ,ClassID Int default 0, UserName   varchar(50), UserPassWord   varchar(50),UserLevel Int default 0, LastLoginTime   DateTime,LastLoginIp varchar(20)) "
-        Dim managerdefault As String = "insert into Manager (ClassID,UserName,UserPassWord,UserLevel,LastLoginTime,LastLoginIp) values('0','admin','" & MD5("123", 16) & "',0,Now(),'127.0.0.1') "
+        Dim managerdefault As String = "insert into Manager (ClassID,UserName,UserPassWord,UserLevel,LastLoginTime,LastLoginIp) values('0','admin','" & MD5("123", 16) & "',0,GETDATE(),'127.0.0.1') "
         ' Runs right after the insert into a table that was just created. With identity(1,1), that
         ' admin row gets id 1, so this update targets it.
         Dim managerdefault2 As String = "update Manager set UserPassWord='" & MD5("123", 16) & "' where id=1 "
@@ -102,6 +102,7 @@ Public Class TestTable
             Directory.CreateDirectory("D:\ZalmeLiaData")
         Else
             MsgBox("检测到目录(D:\ZalmeLiaData) 存在！如目录下有数据库请直接附加！若无请先删除目录。")
+            conn.Close()
             Exit Sub
         End If
 
@@ -119,6 +120,8 @@ Public Class TestTable
             MsgBox("数据库创建成功！")
         Catch ex As SqlException
             MessageBox.Show(ex.Message.ToString)
+        Finally
+            conn.Close()
         End Try
 
 
