@@ -184,6 +184,7 @@ Public Class UserClassManage
 
             ' Picking a node turns Submit off until Add or Edit is pressed again.
             ClassSubmitButton.Enabled = False
+            obj.CloseDB()
         End If
     End Sub
     '排序文本只能文数字
