@@ -77,6 +77,7 @@ Public Class UserManage
             If RoleCheck(Modcon.UserLevel, "UserPassWord") = False Then
                 UserDataGridView.Columns("用户密码").Visible = False
             End If
+            obj.CloseDB()
         End If
     End Sub
 
@@ -322,6 +323,7 @@ Public Class UserManage
             If RoleCheck(Modcon.UserLevel, "UserPassWord") = False Then
                 UserDataGridView.Columns("用户密码").Visible = False
             End If
+            obj.CloseDB()
         End If
 
     End Sub
@@ -339,6 +341,7 @@ Public Class UserManage
             If RoleCheck(Modcon.UserLevel, "UserPassWord") = False Then
                 UserDataGridView.Columns("用户密码").Visible = False
             End If
+            obj.CloseDB()
         End If
     End Sub
 
@@ -499,8 +502,8 @@ Public Class UserManage
 
     Private Sub DataGridView1_CellFormatting(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellFormattingEventArgs) Handles UserDataGridView.CellFormatting
 
-        If e.ColumnIndex = 3 Then
-            If e.Value = "" And e.Value.ToString.Length > 0 Then
+        If e.ColumnIndex >= 0 AndAlso UserDataGridView.Columns(e.ColumnIndex).Name = "用户密码" Then
+            If e.Value IsNot Nothing AndAlso e.Value.ToString.Length > 0 Then
                 e.Value = New String("*", e.Value.ToString.Length)
             End If
         End If
@@ -592,9 +595,9 @@ Public Class UserManage
 
                     Dim SqlUpdate As String = "update UserMain set SearchWord='"
                     Dim Sqlpack As String = SqlUpdate & ReplaceSpace(Trim(GetPinYin(UserDataGridView.Rows(i).Cells("用户名").Value.ToString)) & " " & Trim(GetPinYin(UserDataGridView.Rows(i).Cells("真实姓名").Value.ToString)) & " " & Trim(GetPinYin(UserDataGridView.Rows(i).Cells("类别").Value.ToString)) & " " & Trim(GetPinYin(UserDataGridView.Rows(i).Cells("区域").Value.ToString))) & "' where ID=" & InNumFormat(CInt(UserDataGridView.Rows(i).Cells("用户ID").Value.ToString)) & ""
-                    ibjf.ExecuteCommand(Sqlpack)
+                    Dim updated As Boolean = ibjf.ExecuteCommand(Sqlpack)
 
-                    If UserDataGridView.Rows(i).Cells("用户ID").Value <> 0 Then
+                    If updated AndAlso UserDataGridView.Rows(i).Cells("用户ID").Value <> 0 Then
                         isChange = isChange + 1
                     End If
                 Next i
