@@ -9,12 +9,12 @@ Public Class XMLTest
         Else
             stringWrite = stringWrite & "<?xml version=""1.0""?>"
             stringWrite = stringWrite & Environment.NewLine & "<Config>"
-            stringWrite = stringWrite & Environment.NewLine & "<SoftVersion>" & SoftVersion & "</SoftVersion>"
-            stringWrite = stringWrite & Environment.NewLine & "<DatabaseAddress>" & DatabaseAddress & "</DatabaseAddress>"
-            stringWrite = stringWrite & Environment.NewLine & "<DatabaseName>" & DatabaseName & "</DatabaseName>"
-            stringWrite = stringWrite & Environment.NewLine & "<DatabaseUser>" & DatabaseUser & "</DatabaseUser>"
-            stringWrite = stringWrite & Environment.NewLine & "<DatabasePassword>" & DatabasePassword & "</DatabasePassword>"
-            stringWrite = stringWrite & Environment.NewLine & "<RegisterCode>" & RegisterCode & "</RegisterCode>"
+            stringWrite = stringWrite & Environment.NewLine & "<SoftVersion>" & System.Security.SecurityElement.Escape(CStr(SoftVersion)) & "</SoftVersion>"
+            stringWrite = stringWrite & Environment.NewLine & "<DatabaseAddress>" & System.Security.SecurityElement.Escape(CStr(DatabaseAddress)) & "</DatabaseAddress>"
+            stringWrite = stringWrite & Environment.NewLine & "<DatabaseName>" & System.Security.SecurityElement.Escape(CStr(DatabaseName)) & "</DatabaseName>"
+            stringWrite = stringWrite & Environment.NewLine & "<DatabaseUser>" & System.Security.SecurityElement.Escape(CStr(DatabaseUser)) & "</DatabaseUser>"
+            stringWrite = stringWrite & Environment.NewLine & "<DatabasePassword>" & System.Security.SecurityElement.Escape(CStr(DatabasePassword)) & "</DatabasePassword>"
+            stringWrite = stringWrite & Environment.NewLine & "<RegisterCode>" & System.Security.SecurityElement.Escape(CStr(RegisterCode)) & "</RegisterCode>"
             stringWrite = stringWrite & Environment.NewLine & "<IsConfig>No</IsConfig>"
             stringWrite = stringWrite & "</Config>"
             IO.File.WriteAllText(strPathConfig, stringWrite)
