@@ -289,13 +289,13 @@ Partial Public Class ProductInManage
         ' The flag is reset before the dialog opens. Only a True set by the dialog leads to a
         ' write, so a True left over from an earlier edit cannot save anything.
         Modcon.IsListAccessDescribe = False
-        My.Forms.ListAccessDescribe.ShowDialog()
-        ' A receipt number of 0 means the receipt is invalid, and nothing is written even if the
-        ' dialog was confirmed.
+        ' A receipt number of 0 means the receipt is invalid, so the note dialog is not
+        ' opened.
         If ModFunction.InNumFormat(ProductInDataGridView.CurrentRow.Cells("入库单号").Value.ToString()) = 0 Then
             MsgBox("库单已无效，无法辑编！")
             Exit Sub
         End If
+        My.Forms.ListAccessDescribe.ShowDialog()
         If Modcon.IsListAccessDescribe = True Then
             Obj = New ClassData
             If Obj.OpenDB = True Then
