@@ -186,7 +186,7 @@ Public Class SupplierManage
             Dim reader As OleDbDataReader = obj.GetDataReader(sql)
             If reader.Read Then
                 IDTextBox.Text = reader("ID").ToString()
-                ClassComboBox.Text = reader("ClassID").ToString()
+                ClassComboBox.Text = SupplierDataGridView.CurrentRow.Cells("类别").Value.ToString()
                 NameTextBox.Text = reader("MyName").ToString()
                 PasswordTextBox.Text = reader("MyPassword").ToString()
                 LevelTextBox.Text = reader("UserLevel").ToString()

@@ -245,7 +245,7 @@ Public Class UserManage
                 IDTextBox.Text = reader.Item("ID").ToString
                 UserNameTextBox.Text = reader.Item("UserName").ToString
                 PasswordTextBox.Text = reader.Item("UserPassWord").ToString
-                ClassComboBox.Text = reader.Item("ClassID").ToString
+                ClassComboBox.Text = UserDataGridView.CurrentRow.Cells("类别").Value.ToString
                 NameTextBox.Text = reader.Item("ContactName").ToString
                 SearchWordTextBox.Text = reader.Item("SearchWord").ToString
                 LevelTextBox.Text = reader.Item("UserLevel").ToString
