@@ -190,7 +190,7 @@ Public Class SellerManage
         End If
         Dim Sql As String
         Dim myConnection As New ClassData
-        Sql = "Delete From SellerMain where ID=" & (InNumFormat(SellerDataGridView.CurrentRow.Cells.Item(0).Value.ToString)) & " "
+        Sql = "Delete From SellerMain where ID=" & InNumFormat(Val(IDTextBox.Text)) & " "
         If myConnection.OpenDB = True Then
             If myConnection.ExecuteCommand(Sql) Then
                 MsgBox("删除成功!")

@@ -273,7 +273,7 @@ Public Class UserManage
             Exit Sub
         End If
 
-        Sql = "Delete From UserMain where ID=" & InNumFormat(UserDataGridView.CurrentRow.Cells(0).Value.ToString) & " "
+        Sql = "Delete From UserMain where ID=" & InNumFormat(Val(IDTextBox.Text)) & " "
 
         Dim obje As New ClassData
 
