@@ -296,11 +296,12 @@ Partial Public Class ProductOutManage
         ' Grouping first leaves one row per order number, so each order gets a single update.
         MyMDB = New ClassData
 
-        ' With no selection, or a selected entry that is not an item, CreatorID stays 0 and 0 is
-        ' written to every order.
+        ' With no selection nothing is written; a selected entry that is not an item leaves
+        ' CreatorID at 0.
         CreatorID = 0
         If CreatorComboBox.SelectedIndex = -1 Then
-            CreatorID = 0
+            MsgBox("请先选择操作员！")
+            Exit Sub
         Else
             item = TryCast(CreatorComboBox.Items(CreatorComboBox.SelectedIndex), item)
             If Not item Is Nothing Then

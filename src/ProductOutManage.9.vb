@@ -92,9 +92,10 @@ Partial Public Class ProductOutManage
         Call ProductCount()
         Dim dataBase As New ClassData
         Dim SellerID As Integer = 0
-        ' With no agent selected, SellerID 0 is written to every listed order.
+        ' With no agent selected nothing is written to the database.
         If Me.SellerComboBox.SelectedIndex = -1 Then
-            SellerID = 0
+            MsgBox("请先选择代理商！")
+            Exit Sub
         Else
             ' An entry that is not an item also leaves SellerID at 0.
             Dim mItem As item = TryCast(Me.SellerComboBox.Items.Item(Me.SellerComboBox.SelectedIndex), item)

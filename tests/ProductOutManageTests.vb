@@ -298,9 +298,10 @@ Public Class ProductOutManageTests
                    f.ShowButton.PerformClick()
                    f.RefreshCreatorButton.PerformClick()
                    f.ShowButton.PerformClick()
+                   Dim seller = Scalar("select SellerID from ProductOutList")
                    f.RefreshSellerButton.PerformClick()
-                   Assert.Equal("成功更新数据库里的  1 张出库单！可刷新显示新状态。", UI.Seen.Last())
-                   Assert.Equal("2|0", Scalar("select CreatorID || '|' || SellerID from ProductOutList"))
+                   Assert.Equal("请先选择代理商！", UI.Seen.Last())
+                   Assert.Equal("2|" & seller, Scalar("select CreatorID || '|' || SellerID from ProductOutList"))
                End Sub)
     End Sub
 
