@@ -40,6 +40,7 @@ Partial Public Class ProductIn
                                 PriceString & ",A.MyDescribe as 商品描述,A.RecordTime as 录入时间,A.MakeUpType as 组成分解类型,A.MakeUpList as 组成分解列表 " & _
                                 " from ProductMain A,ProductClass B where A.ClassID=B.ClassID And A.IsValid=1  And A.ClassID=" & Val(ClassTreeView.SelectedNode.Tag), "Product")
             ProductDataGridView.DataSource = ds.Tables("Product").DefaultView
+            DbObj.CloseDB()
         End If
 
     End Sub
@@ -141,6 +142,7 @@ Partial Public Class ProductIn
         If DbObj.OpenDB Then
             ds = DbObj.GetDateSet(sqlstr, "Product")
             ProductDataGridView.DataSource = ds.Tables("Product").DefaultView
+            DbObj.CloseDB()
         End If
 
     End Sub
@@ -179,6 +181,7 @@ Partial Public Class ProductIn
                                 PriceString & ",A.MyDescribe as 商品描述,A.RecordTime as 录入时间,A.MakeUpType as 组成分解类型,A.MakeUpList as 组成分解列表 " & _
                                 " from ProductMain A,ProductClass B where A.ClassID=B.ClassID ", "Product")
             ProductDataGridView.DataSource = ds.Tables("Product").DefaultView
+            DbObj.CloseDB()
         End If
 
     End Sub
