@@ -345,15 +345,15 @@ Public Class Config
         Dim I As Integer = 0
         If ThisClass.OpenDB = True Then
             Try
-            ' The inner join leaves out suppliers whose ClassID has no matching SupplierClass row.
-            ThisDs = ThisClass.GetDateSet("select A.ID as 供应商ID,A.MyName as 名称,B.ClassName as 类别,A.UserLevel as 等级,A.Telephone as 电话,A.ContactName as 联系人,A.Address as 地址 from SupplierMain A,SupplierClass B Where A.ClassID=B.ClassID Order by B.InOrder,B.className,A.myName", "Supplier")
-            For Each DR As System.Data.DataRow In ThisDs.Tables("Supplier").Rows
-                SupplierComboBox.Items.Add(New item(DR("供应商ID").ToString, DR("类别").ToString & ":" & DR("名称").ToString & "-" & DR("联系人").ToString))
-                If CInt(DR("供应商ID").ToString) = SelectID Then
-                    SupplierComboBox.SelectedIndex = I
-                End If
-                I += 1
-            Next
+                ' The inner join leaves out suppliers whose ClassID has no matching SupplierClass row.
+                ThisDs = ThisClass.GetDateSet("select A.ID as 供应商ID,A.MyName as 名称,B.ClassName as 类别,A.UserLevel as 等级,A.Telephone as 电话,A.ContactName as 联系人,A.Address as 地址 from SupplierMain A,SupplierClass B Where A.ClassID=B.ClassID Order by B.InOrder,B.className,A.myName", "Supplier")
+                For Each DR As System.Data.DataRow In ThisDs.Tables("Supplier").Rows
+                    SupplierComboBox.Items.Add(New item(DR("供应商ID").ToString, DR("类别").ToString & ":" & DR("名称").ToString & "-" & DR("联系人").ToString))
+                    If CInt(DR("供应商ID").ToString) = SelectID Then
+                        SupplierComboBox.SelectedIndex = I
+                    End If
+                    I += 1
+                Next
             Finally
                 ThisClass.CloseDB()
             End Try
@@ -367,15 +367,15 @@ Public Class Config
         Dim I As Integer = 0
         If ThisClass.OpenDB = True Then
             Try
-            ' Users without a matching UserClass row are not listed.
-            ThisDs = ThisClass.GetDateSet("select A.ID as 用户ID,A.UserName as 用户名,A.ContactName as 名称,B.ClassName as 类别 from UserMain A,UserClass B Where A.ClassID=B.ClassID order by B.InOrder,B.ClassName,A.UserName", "Creator")
-            For Each DR As System.Data.DataRow In ThisDs.Tables("Creator").Rows
-                CreatorComboBox.Items.Add(New item(DR("用户ID").ToString, DR("类别").ToString & ":" & DR("用户名").ToString & "-" & DR("名称").ToString))
-                If CInt(DR("用户ID").ToString) = SelectID Then
-                    CreatorComboBox.SelectedIndex = I
-                End If
-                I += 1
-            Next
+                ' Users without a matching UserClass row are not listed.
+                ThisDs = ThisClass.GetDateSet("select A.ID as 用户ID,A.UserName as 用户名,A.ContactName as 名称,B.ClassName as 类别 from UserMain A,UserClass B Where A.ClassID=B.ClassID order by B.InOrder,B.ClassName,A.UserName", "Creator")
+                For Each DR As System.Data.DataRow In ThisDs.Tables("Creator").Rows
+                    CreatorComboBox.Items.Add(New item(DR("用户ID").ToString, DR("类别").ToString & ":" & DR("用户名").ToString & "-" & DR("名称").ToString))
+                    If CInt(DR("用户ID").ToString) = SelectID Then
+                        CreatorComboBox.SelectedIndex = I
+                    End If
+                    I += 1
+                Next
             Finally
                 ThisClass.CloseDB()
             End Try
@@ -389,15 +389,15 @@ Public Class Config
         Dim I As Integer = 0
         If ThisClass.OpenDB = True Then
             Try
-            ' Agents without a matching SellerClass row are not listed.
-            ThisDs = ThisClass.GetDateSet("select A.ID as 代理商ID,A.MyName as 名称,B.ClassName as 类别,A.UserLevel as 等级,A.Telephone as 电话,A.ContactName as 联系人,A.Address as 地址 from SellerMain A,SellerClass B Where A.ClassID=B.ClassID order by B.InOrder,B.className,A.myName ", "Seller")
-            For Each DR As System.Data.DataRow In ThisDs.Tables("Seller").Rows
-                SellerComboBox.Items.Add(New item(DR("代理商ID").ToString, DR("类别").ToString & ":" & DR("名称").ToString & "-" & DR("联系人").ToString))
-                If CInt(DR("代理商ID").ToString) = SelectID Then
-                    SellerComboBox.SelectedIndex = I
-                End If
-                I += 1
-            Next
+                ' Agents without a matching SellerClass row are not listed.
+                ThisDs = ThisClass.GetDateSet("select A.ID as 代理商ID,A.MyName as 名称,B.ClassName as 类别,A.UserLevel as 等级,A.Telephone as 电话,A.ContactName as 联系人,A.Address as 地址 from SellerMain A,SellerClass B Where A.ClassID=B.ClassID order by B.InOrder,B.className,A.myName ", "Seller")
+                For Each DR As System.Data.DataRow In ThisDs.Tables("Seller").Rows
+                    SellerComboBox.Items.Add(New item(DR("代理商ID").ToString, DR("类别").ToString & ":" & DR("名称").ToString & "-" & DR("联系人").ToString))
+                    If CInt(DR("代理商ID").ToString) = SelectID Then
+                        SellerComboBox.SelectedIndex = I
+                    End If
+                    I += 1
+                Next
             Finally
                 ThisClass.CloseDB()
             End Try

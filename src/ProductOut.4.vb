@@ -91,52 +91,52 @@ Partial Public Class ProductOut
         Dim MySQL As String = " select A.ID as 商品ID,A.Barcode as 条形码,A.MyName as 商品名称,B.ClassName as 类别,A.Brand as 品牌,A.Model as 型号,A.Standard as 规格,A.PackageNum as 包装数,A.Unit as 单位,A.StoreNum as 库存" & strStoreNum & strStoreNumAdd & ",A.PriceIn as 入库价,A.PriceOut as 出库价" & strPriceOut & ",A.MyDescribe as 商品描述,A.RecordTime as 录入时间 from ProductMain A,ProductClass B where A.ClassID=B.ClassID And A.Barcode = '" & InStringFormat(ByBarcodeTextBox.Text.Trim) & "'"
         If MyClassData.OpenDB Then
             Try
-            MyOleDbDataReader = MyClassData.GetDataReader(MySQL)
+                MyOleDbDataReader = MyClassData.GetDataReader(MySQL)
 
-            If MyOleDbDataReader.Read Then
-                MyID = MyOleDbDataReader("商品ID")
-                MyName = MyOleDbDataReader("商品名称")
-                MyClassName = MyOleDbDataReader("类别")
-                MyStandard = MyOleDbDataReader("品牌") & " " & MyOleDbDataReader("型号") & " " & MyOleDbDataReader("规格")
-                MyNum = InNumFormat(MyOleDbDataReader(TmpDefaultStoere))
+                If MyOleDbDataReader.Read Then
+                    MyID = MyOleDbDataReader("商品ID")
+                    MyName = MyOleDbDataReader("商品名称")
+                    MyClassName = MyOleDbDataReader("类别")
+                    MyStandard = MyOleDbDataReader("品牌") & " " & MyOleDbDataReader("型号") & " " & MyOleDbDataReader("规格")
+                    MyNum = InNumFormat(MyOleDbDataReader(TmpDefaultStoere))
 
-                Dim TempStr As Object = ""
-                If PackageNumCheckBox.Checked Then
-                    TempStr = "{" & MyOleDbDataReader("包装数") & "}"
+                    Dim TempStr As Object = ""
+                    If PackageNumCheckBox.Checked Then
+                        TempStr = "{" & MyOleDbDataReader("包装数") & "}"
+                    Else
+                        TempStr = ""
+                    End If
+
+                    MyUnit = MyOleDbDataReader("单位") & TempStr
+                    MyBarcode = MyOleDbDataReader("条形码")
+                    ' Cut to 30 characters to fit the UI.
+                    TmpTitleBar = Mid(InDVStringFormat(MyOleDbDataReader("商品描述")), 1, 30) '长度要根据UI改动
+                    TmpPrice = MyOleDbDataReader("入库价")
+                    MyNum = InNumFormat(MyOleDbDataReader(TmpDefaultStoere))
+
+                    '========================================
+                    '出库价格的初始化
+                    If ByPriceOutRadioButton.Checked Then
+                        TmpPrice1 = InNumFormat(MyOleDbDataReader("出库价"))
+                    ElseIf ByPriceInRadioButton.Checked Then
+                        TmpPrice1 = InNumFormat(MyOleDbDataReader("入库价"))
+                    Else
+                        For i = 0 To UBound(TmpPriceArray)
+                            ' PriceRadioButtonList must hold at least as many buttons as there are
+                            ' price types. Index i reads column 价格(i+1).
+                            If PriceRadioButtonList(i).Checked Then
+                                TmpPrice1 = InNumFormat(MyOleDbDataReader("价格" & (i + 1).ToString))
+                            End If
+                        Next
+                    End If
+                    ' The multiplier applies to whichever base was picked. Example: base 10 with
+                    ' multiplier 1.2 gives 12.
+                    TmpPrice1 = TmpPrice1 * InNumFormat(PriceMultiplierTextBox.Text) '价格系数
+                    '========================================
                 Else
-                    TempStr = ""
+                    MsgBox("该商品不存在！")
+                    Exit Sub
                 End If
-
-                MyUnit = MyOleDbDataReader("单位") & TempStr
-                MyBarcode = MyOleDbDataReader("条形码")
-                ' Cut to 30 characters to fit the UI.
-                TmpTitleBar = Mid(InDVStringFormat(MyOleDbDataReader("商品描述")), 1, 30) '长度要根据UI改动
-                TmpPrice = MyOleDbDataReader("入库价")
-                MyNum = InNumFormat(MyOleDbDataReader(TmpDefaultStoere))
-
-                '========================================
-                '出库价格的初始化
-                If ByPriceOutRadioButton.Checked Then
-                    TmpPrice1 = InNumFormat(MyOleDbDataReader("出库价"))
-                ElseIf ByPriceInRadioButton.Checked Then
-                    TmpPrice1 = InNumFormat(MyOleDbDataReader("入库价"))
-                Else
-                    For i = 0 To UBound(TmpPriceArray)
-                        ' PriceRadioButtonList must hold at least as many buttons as there are
-                        ' price types. Index i reads column 价格(i+1).
-                        If PriceRadioButtonList(i).Checked Then
-                            TmpPrice1 = InNumFormat(MyOleDbDataReader("价格" & (i + 1).ToString))
-                        End If
-                    Next
-                End If
-                ' The multiplier applies to whichever base was picked. Example: base 10 with
-                ' multiplier 1.2 gives 12.
-                TmpPrice1 = TmpPrice1 * InNumFormat(PriceMultiplierTextBox.Text) '价格系数
-                '========================================
-            Else
-                MsgBox("该商品不存在！")
-                Exit Sub
-            End If
             Finally
                 If MyOleDbDataReader IsNot Nothing Then MyOleDbDataReader.Close()
                 MyClassData.CloseDB()
