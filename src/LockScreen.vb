@@ -5,10 +5,9 @@ Public Class LockScreen
     Private PasswordUnlocked As Boolean = False
 
     Private Sub LockSreen_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
-        If e.CloseReason = CloseReason.UserClosing And Not PasswordUnlocked Then
-            If Not (LockScreenPassword = "" Or LockScreenPassword Is Nothing Or RoleCheck(UserLevel, "EditConfig") = False) Then
-                e.Cancel = True
-            End If
+        ' The password box shows only when Load found that a password is needed.
+        If e.CloseReason = CloseReason.UserClosing And Not PasswordUnlocked And LockPasswordButton.Visible Then
+            e.Cancel = True
         End If
     End Sub
 
