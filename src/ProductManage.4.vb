@@ -134,6 +134,7 @@ Partial Public Class ProductManage
             ProductDataGridView.AutoSizeRowsMode = DataGridViewAutoSizeRowsMode.None
             ds = m.GetDateSet(sProductSQl, "Product")
             ProductDataGridView.DataSource = ds.Tables("Product").DefaultView
+            m.CloseDB()
         End If
         ' Mono's grid makes no column of its own for a byte-array field, and its picture cells can't show an empty
         ' one, so the pictures get their column here.
