@@ -24,7 +24,7 @@ Module Modcon
     ''' Jet 4.0 form for the older .mdb file format, with the same path rule and a .mdb extension.
     ''' </summary>
     Public ConnectStringAccessOLD As String = "Provider=microsoft.jet.oledb.4.0; User ID=Admin ;Persist Security Info=False;Jet OLEDB:Database Password=" & DatabasePassword & ";data source=" & Application.StartupPath & "\" & DatabaseName & ".mdb "
-    Public ConnectStringSSL As String = "Data Source=ADMIN;Persist Security Info=True;User ID=abc;Password=YOUR_DATABASE_PASSWORD"
+    Public ConnectStringSSL As String = "Provider=SQLOLEDB;Data Source=ADMIN;Persist Security Info=True;User ID=abc;Password=YOUR_DATABASE_PASSWORD"
     Public TestStr As String = ""   'TestStr是测试SQL语句字符串
     Public sqlConnectionA As OleDbConnection
     Public SoftInfo As String = "ZS8进销存管理软件"   '软件介绍
