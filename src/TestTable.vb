@@ -7,7 +7,7 @@ Imports System.IO
 ''' </summary>
 Public Class TestTable
 
-    Dim ConnectionString As String = "Data Source=.;Initial Catalog=;User Id=sa;Password=;"
+    Dim ConnectionString As String = "Data Source=.;Initial Catalog=;User Id=" & DatabaseUser & ";Password=" & DatabasePassword & ";"
     Dim reader As SqlDataReader = Nothing
     Dim conn As SqlConnection = Nothing
     Dim cmd As SqlCommand = Nothing
