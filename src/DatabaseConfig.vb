@@ -182,10 +182,10 @@ Public Class DatabaseConfig
             ' doubled. For example, a]b becomes [a]]b], and C:\O'Neil becomes 'C:\O''Neil'.
             Dim DbName As String = Trim(DatabaseNameTextBox.Text).Replace("]", "]]")
             Dim DbFile As String = (DataBasePath & "\" & Trim(DatabaseNameTextBox.Text)).Replace("'", "''")
-            ' Sizes are in MB. The data file starts at 3, is capped at 5 and grows by 10%. The log
+            ' Sizes are in MB. The data file starts at 3, has no cap and grows by 10%. The log
             ' starts at 3, is capped at 20 and grows by 1. The logical file names are the database
             ' name plus "_data" and "_log".
-            strsql = "CREATE DATABASE [" & DbName & "] ON PRIMARY (Name=[" & DbName & "_data], filename = '" & DbFile & ".mdf', size=3,maxsize=5, filegrowth=10%) log on(name=[" & DbName & "_log], filename='" & DbFile & ".ldf',size=3,maxsize=20,filegrowth=1)"
+            strsql = "CREATE DATABASE [" & DbName & "] ON PRIMARY (Name=[" & DbName & "_data], filename = '" & DbFile & ".mdf', size=3,maxsize=unlimited, filegrowth=10%) log on(name=[" & DbName & "_log], filename='" & DbFile & ".ldf',size=3,maxsize=20,filegrowth=1)"
             sqlcommand = New SqlClient.SqlCommand(strsql, sqlconnection)
             Try
                 sqlcommand.ExecuteNonQuery()

@@ -106,11 +106,11 @@ Public Class TestTable
             Exit Sub
         End If
 
-        ' Sizes are in MB. The data file starts at 3 MB, grows by 10% (0.3 MB at first) and is
-        ' capped at 5 MB. The log starts at 3 MB, grows 1 MB at a time and is capped at 20 MB. The
+        ' Sizes are in MB. The data file starts at 3 MB, grows by 10% (0.3 MB at first) and has no
+        ' cap. The log starts at 3 MB, grows 1 MB at a time and is capped at 20 MB. The
         ' paths must match the folder created above.
         Dim sqlCreateDB As String = "CREATE DATABASE ZalmeLia ON PRIMARY " & _
-        "(Name=ZalmeLia_data, filename = 'D:\ZalmeLiaData\ZalmeLia.mdf', size=3,maxsize=5, filegrowth=10%) " & _
+        "(Name=ZalmeLia_data, filename = 'D:\ZalmeLiaData\ZalmeLia.mdf', size=3,maxsize=unlimited, filegrowth=10%) " & _
         "log on(name=ZalmeLia_log, filename='D:\ZalmeLiaData\ZalmeLia.ldf',size=3,maxsize=20,filegrowth=1)"
 
         cmd = New SqlCommand(sqlCreateDB, conn)
